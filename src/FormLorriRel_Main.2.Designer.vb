@@ -1,0 +1,57 @@
+Partial Class FormLorriRel_Main
+    Inherits DevExpress.XtraBars.Ribbon.RibbonForm
+
+    Friend WithEvents RibbonStatusBar As DevExpress.XtraBars.Ribbon.RibbonStatusBar
+    Friend WithEvents ClientPanel As DevExpress.XtraEditors.PanelControl
+    Friend WithEvents view As MindFusion.Diagramming.WinForms.DiagramView
+    Friend WithEvents Diagram As MindFusion.Diagramming.Diagram
+    Friend WithEvents DockManager_TalteniaCard As DevExpress.XtraBars.Docking.DockManager
+    Friend WithEvents DockPanel_Card As DevExpress.XtraBars.Docking.DockPanel
+    Friend WithEvents DockPanel1_Container As DevExpress.XtraBars.Docking.ControlContainer
+    Friend WithEvents DefaultLookAndFeel_TalteniaCard As DevExpress.LookAndFeel.DefaultLookAndFeel
+    Friend WithEvents NavBar_AllCards As DevExpress.XtraNavBar.NavBarControl
+    Friend WithEvents gControl As DevExpress.XtraNavBar.NavBarGroup
+    Friend WithEvents cStart As DevExpress.XtraNavBar.NavBarItem
+    Friend WithEvents cEnd As DevExpress.XtraNavBar.NavBarItem
+    Friend WithEvents cOn As DevExpress.XtraNavBar.NavBarItem
+    Private WithEvents imageCollection_Large As DevExpress.Utils.ImageCollection
+    Private WithEvents imageCollection_Small As DevExpress.Utils.ImageCollection
+    Friend WithEvents ImageCollection_Card As DevExpress.Utils.ImageCollection
+    Friend WithEvents ImageCollection_Icon As DevExpress.Utils.ImageCollection
+    Friend WithEvents cOff As DevExpress.XtraNavBar.NavBarItem
+    Friend WithEvents cIn As DevExpress.XtraNavBar.NavBarItem
+    Friend WithEvents cDelay As DevExpress.XtraNavBar.NavBarItem
+    Friend WithEvents cLabel As DevExpress.XtraNavBar.NavBarItem
+    Friend WithEvents cGoto As DevExpress.XtraNavBar.NavBarItem
+    Friend WithEvents cIf As DevExpress.XtraNavBar.NavBarItem
+    Friend WithEvents cElse As DevExpress.XtraNavBar.NavBarItem
+    Friend WithEvents cEndIf As DevExpress.XtraNavBar.NavBarItem
+    Friend WithEvents cFor As DevExpress.XtraNavBar.NavBarItem
+    Friend WithEvents cNext As DevExpress.XtraNavBar.NavBarItem
+    Friend WithEvents gFlow As DevExpress.XtraNavBar.NavBarGroup
+    Friend WithEvents cSwitch As DevExpress.XtraNavBar.NavBarItem
+    Friend WithEvents cIR As DevExpress.XtraNavBar.NavBarItem
+    Friend WithEvents cSignal As DevExpress.XtraNavBar.NavBarItem
+    Friend WithEvents gRobot As DevExpress.XtraNavBar.NavBarGroup
+    Friend WithEvents cGo As DevExpress.XtraNavBar.NavBarItem
+    Friend WithEvents cBack As DevExpress.XtraNavBar.NavBarItem
+    Friend WithEvents cLeft As DevExpress.XtraNavBar.NavBarItem
+    Friend WithEvents cRight As DevExpress.XtraNavBar.NavBarItem
+    Friend WithEvents cStop As DevExpress.XtraNavBar.NavBarItem
+    Friend WithEvents cCW As DevExpress.XtraNavBar.NavBarItem
+    Friend WithEvents cCCW As DevExpress.XtraNavBar.NavBarItem
+    Friend WithEvents cDCStop As DevExpress.XtraNavBar.NavBarItem
+    Friend WithEvents cDelay100 As DevExpress.XtraNavBar.NavBarItem
+    Friend WithEvents cSet As DevExpress.XtraNavBar.NavBarItem
+    Friend WithEvents cSpeed As DevExpress.XtraNavBar.NavBarItem
+    Friend WithEvents cSpeed0 As DevExpress.XtraNavBar.NavBarItem
+    Friend WithEvents cSpeed1 As DevExpress.XtraNavBar.NavBarItem
+    Friend WithEvents cSound As DevExpress.XtraNavBar.NavBarItem
+    Friend WithEvents cServo1 As DevExpress.XtraNavBar.NavBarItem
+    Friend WithEvents cServo2 As DevExpress.XtraNavBar.NavBarItem
+    Friend WithEvents cServo3 As DevExpress.XtraNavBar.NavBarItem
+    Friend WithEvents cStep1 As DevExpress.XtraNavBar.NavBarItem
+    Friend WithEvents cStep2 As DevExpress.XtraNavBar.NavBarItem
+    Friend WithEvents cStep3 As DevExpress.XtraNavBar.NavBarItem
+    Friend WithEvents gRemote As DevExpress.XtraNavBar.NavBarGroup
+End Class

@@ -1,0 +1,20 @@
+Public Class XtraFuncDelay100
+
+    Private Sub XtraFunc_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        ' Item 0 stands for a stored value of 1. A stored value outside 1 to the item count throws
+        ' when assigned here.
+        cbSecond.SelectedIndex = FormLorriRel_Main.DelaySecond100 - 1
+    End Sub
+
+    Private Sub btnCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCancel.Click
+        FormLorriRel_Main.RtnButton = 0
+        Me.Close()
+    End Sub
+
+    Private Sub btnOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOK.Click
+        FormLorriRel_Main.RtnButton = 1
+        ' Stores the listed number times ten, so an item reading 3 gives 30.
+        FormLorriRel_Main.DelaySecond100 = Val(cbSecond.SelectedItem.ToString) * 10
+        Me.Close()
+    End Sub
+End Class

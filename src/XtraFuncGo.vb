@@ -1,0 +1,20 @@
+Public Class XtraFuncGo
+
+    Private Sub XtraFunc_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        ' The index equals the stored value directly, with no offset.
+        cbSecond.SelectedIndex = FormLorriRel_Main.RobotDelaySecond
+    End Sub
+
+    Private Sub btnCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCancel.Click
+        FormLorriRel_Main.RtnButton = 0
+        Me.Close()
+    End Sub
+
+    Private Sub btnOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOK.Click
+        FormLorriRel_Main.RtnButton = 1
+        ' Stores the listed number times ten, so an item reading 2 gives 20.
+        FormLorriRel_Main.RobotDelaySecond = Val(cbSecond.SelectedItem.ToString) * 10
+
+        Me.Close()
+    End Sub
+End Class

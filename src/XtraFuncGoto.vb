@@ -1,0 +1,19 @@
+Public Class XtraFuncGoto
+
+    Private Sub XtraFunc_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        ' PositionNumber must lie in 0 to 15, the indexes of the sixteen list items.
+        cbPosition.SelectedIndex = FormLorriRel_Main.PositionNumber
+    End Sub
+
+    Private Sub btnCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCancel.Click
+        ' RtnButton tells the main window 0 for Cancel and 1 for OK.
+        FormLorriRel_Main.RtnButton = 0
+        Me.Close()
+    End Sub
+
+    Private Sub btnOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOK.Click
+        FormLorriRel_Main.RtnButton = 1
+        FormLorriRel_Main.PositionNumber = Val(cbPosition.SelectedItem.ToString())
+        Me.Close()
+    End Sub
+End Class
