@@ -96,7 +96,7 @@ Partial Public Class FormLorriRel_Main
                     CreateNext(link)
                 Case "Set"
                     CreateSet(link)
-                Case "Rnd"
+                Case "Random"
                     CreateRandom(link)
                 Case "Over"
                     CreateOver(link)

@@ -460,7 +460,7 @@ Partial Public Class FormLorriRel_Main
                     CreateNext(link)
                 Case "SET"
                     CreateSet(link)
-                Case "RND"
+                Case "RANDOM"
                     CreateRandom(link)
                 Case "OVER"
                     CreateOver(link)
@@ -530,7 +530,7 @@ Partial Public Class FormLorriRel_Main
     End Sub
 
     Private Sub cRnd_LinkPressed(ByVal sender As System.Object, ByVal e As DevExpress.XtraNavBar.NavBarLinkEventArgs) Handles cRnd.LinkPressed
-        dragItem = "Rnd"
+        dragItem = "Random"
         ' The status text index is the card number plus 100, so a card number of 5 reads string
         ' 105.
         SB_Buffer.Caption = SelectStr(IsLang, LorriRel.GetCardCmdNumber(CType(dragItem, String)) + 100)
