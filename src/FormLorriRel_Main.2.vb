@@ -260,7 +260,7 @@ Partial Public Class FormLorriRel_Main
         End Select
     End Sub
 
-    Private Sub FormLorriRel_Main_FormClosing(sender As Object, e As System.Windows.Forms.FormClosingEventArgs)
+    Private Sub FormLorriRel_Main_FormClosing(sender As Object, e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         On Error Resume Next
         If DiagramModified Then
             If Windows.Forms.MessageBox.Show(Me, SelectStr(IsLang, 2), SelectStr(IsLang, 3), MessageBoxButtons.YesNo, MessageBoxIcon.Warning) = Windows.Forms.DialogResult.No Then e.Cancel = True
@@ -270,7 +270,7 @@ Partial Public Class FormLorriRel_Main
         SaveINI()
     End Sub
 
-    Private Sub FormLorriRel_Main_KeyDown(sender As Object, e As System.Windows.Forms.KeyEventArgs)
+    Private Sub FormLorriRel_Main_KeyDown(sender As Object, e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
         If e.KeyCode = System.Windows.Forms.Keys.Delete Then
             DiagramSelectionRemoveOK = False
         End If

@@ -69,7 +69,7 @@ Partial Public Class FormLorriRel_Main
         End If
     End Sub
 
-    Private Sub FormLorriRel_Main_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub FormLorriRel_Main_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs) Handles Me.KeyPress
         ' Character codes 3, 22 and 24 are the control characters produced by Ctrl+C, Ctrl+V and
         ' Ctrl+X.
         Select Case Asc(e.KeyChar)
@@ -83,7 +83,7 @@ Partial Public Class FormLorriRel_Main
                 Diagram.Selection.Clear()
         End Select
     End Sub
-    Private Sub FormLorriRel_Main_KeyUp(sender As Object, e As KeyEventArgs)
+    Private Sub FormLorriRel_Main_KeyUp(sender As Object, e As KeyEventArgs) Handles Me.KeyUp
         On Error Resume Next
         If e.KeyCode = Keys.Delete And DiagramSelectionRemoveOK Then
             Diagram.Selection.Items.Clear()
@@ -99,7 +99,7 @@ Partial Public Class FormLorriRel_Main
             SaveHistory()
         End If
     End Sub
-    Private Sub FormLorriRel_Main_Load(sender As Object, e As EventArgs)
+    Private Sub FormLorriRel_Main_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         On Error Resume Next
         LoadINI()
         ClearHistory()

@@ -316,7 +316,7 @@ Partial Public Class FormLorriRel_Main
 
     End Sub
 
-    Private Sub FormLorriRel_Main_Resize(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub FormLorriRel_Main_Resize(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Resize
         view_Resize()
     End Sub
 

@@ -31,14 +31,13 @@ Partial Public Class FormLorriRel_Main
     ''' DragCard starts at 0 until it is assigned.
     ''' </summary>
     Private DragCard As Integer
-    Public LorriRel As ClassCard
+    Public LorriRel As New ClassCard
     Public TotalCards As Integer
     Private CurrentCards As Integer
     ''' <summary>
-    ''' RectangleF fields start as all-zero rectangles. A size read before assignment has zero width
-    ''' and height.
+    ''' The bounds a new card gets before ReLocateCard places it: the 80 by 50 of InsertCard.
     ''' </summary>
-    Private defaultPosition As RectangleF
+    Private defaultPosition As New RectangleF(0, 0, 80, 50)
     Private smallSize As RectangleF
     Private dragItem As Object
     ''' <summary>

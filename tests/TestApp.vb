@@ -1,0 +1,93 @@
+' Test helper: starts the program once as its own start does (My.MyApplication: the splash, then the main
+' window), on a UI thread of its own, and runs the tests' steps on that thread, where the program's default
+' form instances live.
+Imports System.Reflection
+Imports System.Threading
+
+Public NotInheritable Class TestApp
+
+    Private Shared ReadOnly Gate As New Object
+    Private Shared TheForm As LORRIREL.FormLorriRel_Main
+
+    ''' <summary>The main window, started on first use.</summary>
+    Public Shared ReadOnly Property Main As LORRIREL.FormLorriRel_Main
+        Get
+            SyncLock Gate
+                If TheForm Is Nothing Then Start()
+            End SyncLock
+            Return TheForm
+        End Get
+    End Property
+
+    Private Shared Sub Start()
+        Dim ui As New Thread(Sub() LORRIREL.My.MyProject.Application.Run(New String() {}))
+        ui.SetApartmentState(ApartmentState.STA)
+        ui.IsBackground = True
+        ui.Start()
+        Dim deadline As Date = Now.AddSeconds(60)
+        Do While TheForm Is Nothing
+            If Now > deadline Then Throw New TimeoutException("the main window did not open")
+            Thread.Sleep(100)
+            Try
+                For Each f As Form In Application.OpenForms
+                    If TypeOf f Is LORRIREL.FormLorriRel_Main AndAlso f.IsHandleCreated AndAlso f.Visible Then TheForm = f
+                Next
+            Catch ex As InvalidOperationException
+            End Try
+        Loop
+        TheForm.Invoke(New Action(Sub() Application.DoEvents()))
+    End Sub
+
+    ''' <summary>Runs a step on the program's UI thread.</summary>
+    Public Shared Sub Run(ByVal action As Action)
+        Main.Invoke(action)
+    End Sub
+
+    Public Shared Function Run(Of T)(ByVal fn As Func(Of T)) As T
+        Return CType(Main.Invoke(fn), T)
+    End Function
+
+    ''' <summary>Calls a member of the program by name, private ones too (its event handlers).</summary>
+    Public Shared Function CallMember(ByVal target As Object, ByVal name As String, ParamArray args() As Object) As Object
+        Dim flags As BindingFlags = BindingFlags.Instance Or BindingFlags.Static Or BindingFlags.Public Or BindingFlags.NonPublic
+        Dim t As Type = If(TypeOf target Is Type, CType(target, Type), target.GetType())
+        For Each m As MethodInfo In t.GetMethods(flags)
+            If m.Name = name AndAlso m.GetParameters().Length = args.Length Then
+                Try
+                    Return m.Invoke(If(TypeOf target Is Type, Nothing, target), args)
+                Catch ex As TargetInvocationException
+                    Throw ex.InnerException
+                End Try
+            End If
+        Next
+        Throw New MissingMethodException(t.Name, name)
+    End Function
+
+    ''' <summary>Reads a field of the program by name, private ones too.</summary>
+    Public Shared Function FieldOf(ByVal target As Object, ByVal name As String) As Object
+        Dim flags As BindingFlags = BindingFlags.Instance Or BindingFlags.Public Or BindingFlags.NonPublic
+        Return target.GetType().GetField(name, flags).GetValue(target)
+    End Function
+
+    ''' <summary>
+    ''' Waits, on a thread of its own, for a window whose type is named typeName (a dialog, or Mono's
+    ''' MessageBoxForm) to show, then answers it with action on the UI thread.
+    ''' </summary>
+    Public Shared Sub WhenShown(ByVal typeName As String, ByVal action As Action(Of Form))
+        Dim watcher As New Thread(
+            Sub()
+                Dim deadline As Date = Now.AddSeconds(20)
+                Do While Now < deadline
+                    Thread.Sleep(100)
+                    Dim found As Form = Run(Function() Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(f) f.GetType().Name = typeName AndAlso f.Visible))
+                    If found IsNot Nothing Then
+                        Main.BeginInvoke(New Action(Sub() action(found)))
+                        Exit Sub
+                    End If
+                Loop
+            End Sub)
+        watcher.IsBackground = True
+        watcher.Start()
+    End Sub
+
+End Class
