@@ -1,0 +1,32 @@
+#!/usr/bin/env bash
+# Installs what a new machine lacks, builds the program, the stand-ins and the tests, and runs the tests
+# under Mono (under Xvfb where no display is set). Usage: ./run-tests.sh
+set -euo pipefail
+cd "$(dirname "$0")"
+need=()
+for p in mono-complete xvfb xdotool socat gcc libx11-dev fp-utils x11-utils; do
+  dpkg -s "$p" >/dev/null 2>&1 || need+=("$p")
+done
+if [ ${#need[@]} -gt 0 ]; then
+  apt-get update
+  DEBIAN_FRONTEND=noninteractive apt-get install -y "${need[@]}"
+fi
+dotnet build LORRIREL.slnx
+if [ -z "${DISPLAY:-}" ]; then
+  Xvfb :99 -screen 0 1280x1024x24 >/dev/null 2>&1 &
+  xvfb=$!
+  trap 'kill $xvfb' EXIT
+  export DISPLAY=:99
+  sleep 2
+fi
+cd bin
+set +e
+MONO_IOMAP=all mono xunit.console.exe LORRIREL.Tests.dll -noshadow | tee ../test-output.txt
+rc=${PIPESTATUS[0]}
+set -e
+summary=$(grep -Eo 'Total: [0-9]+, Errors: [0-9]+, Failed: [0-9]+, Skipped: [0-9]+' ../test-output.txt | tail -1)
+if [ -n "$summary" ]; then
+  read -r total errors failed skipped < <(echo "$summary" | grep -Eo '[0-9]+' | tr '\n' ' ')
+  echo "tests: $((total - errors - failed - skipped)) passed, $((failed + errors)) failed, $skipped skipped"
+fi
+exit "$rc"
