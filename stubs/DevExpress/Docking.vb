@@ -164,11 +164,12 @@ Namespace DevExpress.XtraBars.Docking
 
         Private Function TabBounds() As List(Of KeyValuePair(Of Rectangle, DockPanel))
             Dim tabs As New List(Of KeyValuePair(Of Rectangle, DockPanel))
-            Dim x As Integer = 2
-            For Each child As DockPanel In ChildPanels
-                Dim w As Integer = TextWidth(child.Text, Font) + 16
-                tabs.Add(New KeyValuePair(Of Rectangle, DockPanel)(New Rectangle(x, Height - TabHeight + 1, w, TabHeight - 3), child))
-                x += w + 2
+            Dim children As List(Of DockPanel) = ChildPanels.ToList()
+            For i As Integer = 0 To children.Count - 1
+                ' The tabs share the panel's width.
+                Dim x As Integer = 2 + (Width - 2) * i \ children.Count
+                Dim w As Integer = (Width - 2) \ children.Count - 2
+                tabs.Add(New KeyValuePair(Of Rectangle, DockPanel)(New Rectangle(x, Height - TabHeight + 1, w, TabHeight - 3), children(i)))
             Next
             Return tabs
         End Function
