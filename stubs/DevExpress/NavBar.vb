@@ -169,6 +169,7 @@ Namespace DevExpress.XtraNavBar
 
         Protected Overrides Sub OnScroll(se As ScrollEventArgs)
             MyBase.OnScroll(se)
+            hot = Nothing
             Invalidate()
         End Sub
 
