@@ -7,7 +7,6 @@ Imports DevExpress.Skins
 Namespace DevExpress.XtraBars.Docking.Helpers
     Public Enum DockMode
         Standard
-        VS2005
     End Enum
 End Namespace
 
@@ -24,11 +23,6 @@ Namespace DevExpress.XtraBars.Docking
 
     Public Class DockPanelCancelEventArgs
         Inherits CancelEventArgs
-        Public ReadOnly Property Panel As DockPanel
-
-        Public Sub New(panel As DockPanel)
-            Me.Panel = panel
-        End Sub
     End Class
 
     Public Class DockingOptions

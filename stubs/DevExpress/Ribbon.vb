@@ -15,14 +15,12 @@ Namespace DevExpress.XtraBars.Ribbon
 
     Public Enum ShowPageHeadersMode
         [Default]
-        Show
         Hide
     End Enum
 
     Public Enum RibbonQuickAccessToolbarLocation
         [Default]
         Above
-        Below
     End Enum
 
     Public Class RibbonForm
