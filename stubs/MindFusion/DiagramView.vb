@@ -20,6 +20,7 @@ Namespace MindFusion.Diagramming.WinForms
         Private downPt As Point, lastDoc As PointF
         Private downNode As DiagramNode, downLink As DiagramLink
         Private band, dragging, pressed As Boolean
+        Private lastDownTick As Integer, lastDownPt As Point, lastDownNode As DiagramNode
         Private editBox As TextBox, editNode As ShapeNode
 
         Public Property DelKeyAction As DelKeyAction = DelKeyAction.DeleteSelectedItems
@@ -158,8 +159,14 @@ Namespace MindFusion.Diagramming.WinForms
             downNode = _diagram.GetNodeAt(p)
             downLink = If(downNode Is Nothing, _diagram.GetLinkAt(p, 3 / Zoom), Nothing)
             band = downNode Is Nothing AndAlso downLink Is Nothing AndAlso e.Button = MouseButtons.Left
+            ' A second left press on the same card, soon and near enough, is a double click.
+            Dim isDouble = downNode IsNot Nothing AndAlso e.Button = MouseButtons.Left AndAlso downNode Is lastDownNode AndAlso
+                Environment.TickCount - lastDownTick <= SystemInformation.DoubleClickTime AndAlso
+                Math.Abs(e.X - lastDownPt.X) <= SystemInformation.DoubleClickSize.Width AndAlso Math.Abs(e.Y - lastDownPt.Y) <= SystemInformation.DoubleClickSize.Height
+            lastDownTick = Environment.TickCount : lastDownPt = e.Location
+            lastDownNode = If(isDouble OrElse e.Button <> MouseButtons.Left, Nothing, downNode)
             If downNode Is Nothing Then Return
-            If e.Clicks >= 2 AndAlso e.Button = MouseButtons.Left Then
+            If isDouble Then
                 pressed = False
                 _diagram.RaiseNodeDoubleClicked(downNode, e.Button)
                 Return
