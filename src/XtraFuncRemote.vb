@@ -187,7 +187,7 @@ Public Class XtraFuncRemote
     ''' <summary>
     ''' A, B and C are exclusive; checking one here clears the others.
     ''' </summary>
-    Private Sub CheckBoxA_CheckStateChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles CheckBoxA.CheckStateChanged
+    Private Sub CheckBoxA_CheckStateChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles CheckBoxA.CheckedChanged
 
         If CheckBoxB.Checked = True Then CheckBoxB.Checked = False
         If CheckBoxC.Checked = True Then CheckBoxC.Checked = False
@@ -198,7 +198,7 @@ Public Class XtraFuncRemote
 
     End Sub
 
-    Private Sub CheckBoxB_CheckStateChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles CheckBoxB.CheckStateChanged
+    Private Sub CheckBoxB_CheckStateChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles CheckBoxB.CheckedChanged
 
         If CheckBoxA.Checked = True Then CheckBoxA.Checked = False
         If CheckBoxC.Checked = True Then CheckBoxC.Checked = False
@@ -284,7 +284,7 @@ Public Class XtraFuncRemote
         End If
     End Sub
 
-    Private Sub CheckBoxC_CheckStateChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles CheckBoxC.CheckStateChanged
+    Private Sub CheckBoxC_CheckStateChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles CheckBoxC.CheckedChanged
 
         If IRkey() >= 0 Then
             cbValue.SelectedIndex = IRkey()
