@@ -19,6 +19,7 @@ Namespace My
         Protected Overrides Sub OnCreateMainForm()
             Do Until Global.LORRIREL.ModuleLorriRel.ProgramStart
                 Global.System.Threading.Thread.Sleep(50)
+                Global.System.Windows.Forms.Application.DoEvents()
             Loop
             Me.MainForm = Global.LORRIREL.FormLorriRel_Main
         End Sub
