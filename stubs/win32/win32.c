@@ -88,10 +88,11 @@ static void parse_line(const char *p, struct line *l)
     trim(&l->value, &l->value_end);
 }
 
-/* Where the section's first line after its header starts, or NULL. */
+/* Where the section's first line after its header starts, or NULL. A UTF-8 byte order mark
+ * (Mono's Encoding.Default writes one) is passed over, as Windows does. */
 static const char *find_section(const char *text, const char *section)
 {
-    const char *p = text;
+    const char *p = strncmp(text, "\xEF\xBB\xBF", 3) ? text : text + 3;
     struct line l;
     while (*p) {
         parse_line(p, &l);
@@ -164,7 +165,7 @@ static int write_parts(const char *path, const char *text, size_t head, const ch
 int WritePrivateProfileStringA(const char *section, const char *key, const char *value, const char *file)
 {
     char *path, *text, *mid;
-    const char *p, *sec, *at, *end;
+    const char *p, *sec, *at, *end, *nl;
     size_t len = 0;
     struct line l;
     int ok;
@@ -173,13 +174,15 @@ int WritePrivateProfileStringA(const char *section, const char *key, const char 
     path = unix_path(file);
     text = read_file(path, &len);
     if (!text) { text = strdup(""); len = 0; }
+    /* New lines end as the file's lines do; a new file's as on Windows. */
+    nl = (!strchr(text, '\n') || strstr(text, "\r\n")) ? "\r\n" : "\n";
     while (value && (*value == ' ' || *value == '\t')) value++;
     mid = malloc(strlen(section) + (key ? strlen(key) : 0) + (value ? strlen(value) : 0) + 16);
     sec = find_section(text, section);
     if (!sec) {
         /* A new section goes at the end, after a line break if the file lacks one. */
         if (!key || !value) { free(text); free(mid); free(path); return 1; }
-        sprintf(mid, "%s[%s]\r\n%s=%s\r\n", (len && text[len - 1] != '\n') ? "\r\n" : "", section, key, value);
+        sprintf(mid, "%s[%s]%s%s=%s%s", (len && text[len - 1] != '\n') ? nl : "", section, nl, key, value, nl);
         ok = write_parts(path, text, len, mid, len, len);
     } else if (!key) {
         /* Remove the header line and the section's lines. */
@@ -200,11 +203,11 @@ int WritePrivateProfileStringA(const char *section, const char *key, const char 
         if (*p && !l.is_section) {
             at = l.start;
             end = l.next;
-            if (value) sprintf(mid, "%.*s=%s\r\n", (int)(l.name_end - l.name), l.name, value);
+            if (value) sprintf(mid, "%.*s=%s%s", (int)(l.name_end - l.name), l.name, value, nl);
             else mid[0] = 0;
         } else {
             at = end;
-            if (value) sprintf(mid, "%s%s=%s\r\n", (end > text && end[-1] != '\n') ? "\r\n" : "", key, value);
+            if (value) sprintf(mid, "%s%s=%s%s", (end > text && end[-1] != '\n') ? nl : "", key, value, nl);
             else mid[0] = 0;
         }
         ok = write_parts(path, text, at - text, mid, end - text, len);
