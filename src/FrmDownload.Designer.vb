@@ -35,7 +35,7 @@ Partial Class FrmDownload
         Me.lblDownloadStatus = New System.Windows.Forms.Label()
         Me.TimeOutTimer = New System.Windows.Forms.Timer(Me.components)
         Me.btnClose = New System.Windows.Forms.Button()
-        Me.sp = New System.IO.Ports.SerialPort(Me.components)
+        Me.sp = New PolledSerialPort(Me.components)
         Me.GroupBox1.SuspendLayout()
         Me.SuspendLayout()
         '
@@ -139,5 +139,5 @@ Partial Class FrmDownload
     Friend WithEvents lblDownloadStatus As System.Windows.Forms.Label
     Friend WithEvents TimeOutTimer As System.Windows.Forms.Timer
     Friend WithEvents btnClose As System.Windows.Forms.Button
-    Friend WithEvents sp As System.IO.Ports.SerialPort
+    Friend WithEvents sp As PolledSerialPort
 End Class
