@@ -1,0 +1,164 @@
+' J17 port settings and J18 compile and download, against the controller stand-in (stubs/robot) on its virtual serial
+' line, whose program end is COM3 in the tests' folder (bin/). The test process needs stubs/robot/bin/ptyshim.so
+' preloaded (LD_PRELOAD), as the program does, to open the line.
+Imports System.IO
+Imports Xunit
+Imports LORRIREL.ModuleLorriRel
+
+''' <summary>The line and the controller, started once for the tests below; the controller's lines are kept.</summary>
+Public Class RobotLine
+    Implements IDisposable
+    Private ReadOnly Script As String = Path.GetFullPath(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "..", "stubs", "robot", "start-robot.sh"))
+    Private ReadOnly Lines As New List(Of String)
+    Public Controller As Process
+
+    Public Sub New()
+        StartController()
+    End Sub
+
+    Public Sub StartController()
+        Controller = Process.Start(New ProcessStartInfo("sh", """" & Script & """ .") With {.UseShellExecute = False, .RedirectStandardOutput = True})
+        AddHandler Controller.OutputDataReceived, Sub(s, e)
+                                                      SyncLock Lines
+                                                          If e.Data IsNot Nothing Then Lines.Add(e.Data)
+                                                      End SyncLock
+                                                  End Sub
+        Controller.BeginOutputReadLine()
+        Assert.True(Printed("Robot controller on"))
+    End Sub
+
+    ''' <summary>Whether the controller prints a line holding text within 10 s.</summary>
+    Public Function Printed(text As String) As Boolean
+        Dim deadline As Date = Now.AddSeconds(10)
+        Do Until Now > deadline
+            SyncLock Lines
+                If Lines.Any(Function(l) l.Contains(text)) Then Return True
+            End SyncLock
+            Threading.Thread.Sleep(50)
+        Loop
+        Return False
+    End Function
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        If Not Controller.HasExited Then Controller.Kill()
+        Process.Start("sh", """" & Script & """ . stop").WaitForExit()
+    End Sub
+End Class
+
+Public Class RobotTests
+    Implements IClassFixture(Of RobotLine)
+    Private ReadOnly Line As RobotLine
+
+    Public Sub New(line As RobotLine)
+        Me.Line = line
+    End Sub
+
+    ' Download from the ribbon: the window's size and answer after pressing Download, or Nothing if no window opened.
+    Private Shared Function Download(Optional message As Action(Of Form) = Nothing) As String()
+        Dim shown As String() = Nothing
+        TestApp.WhenShown("FrmDownload",
+            Sub(f)
+                Dim d = CType(f, LORRIREL.FrmDownload)
+                If message IsNot Nothing Then TestApp.WhenShown("MessageBoxForm", message)
+                TestApp.CallMember(d, "btnDownload_Click", d, EventArgs.Empty)
+                shown = {d.lblProgramSize.Text, d.lblDownloadStatus.Text}
+                d.Close()
+            End Sub)
+        TestApp.Run(Sub() TestApp.CallMember(TestApp.Main, "iDown_ItemClick", Nothing, Nothing))
+        Return shown
+    End Function
+
+    ' A new program with the given cards between START and END.
+    Private Shared Sub Lay(ParamArray cards As String())
+        TestApp.Run(
+            Sub()
+                TestApp.CallMember(TestApp.Main, "NewLorriRelProgram")
+                For i As Integer = 0 To cards.Length - 1
+                    TestApp.CallMember(TestApp.Main, "InsertCard", cards(i), TestApp.Main.Diagram.FindNode(CStr(i + 1)).OutgoingLinks(0))
+                Next
+            End Sub)
+    End Sub
+
+    ' J18: the frame the controller receives (pairs and checksum &HD5 = low byte of 3+4+&H30+0+&H32+1+&H35+5+&H31+0)
+    ' and its answer shown; the time-out with the controller stopped; the port error with no port; and a card out of
+    ' its range opens no download window.
+    <Fact>
+    Public Sub DownloadSendsTheFrameAndShowsTheAnswer()
+        PCCommPortName = "COM3"
+        Lay("ON=1", "DELAY=5")
+        Assert.Equal("START|ON=1|DELAY=5|END|", TestApp.Run(Function() TestApp.Main.LorriRel.MakeCardToCommandString()).Replace(vbNewLine, "|"))
+        Assert.Equal({"4 Cards", "Success"}, Download())
+        Assert.True(Line.Printed("Frame of 4 pairs: (&H30,0) (&H32,1) (&H35,5) (&H31,0)"))
+        Assert.True(Line.Printed("Checksum &HD5 good, answered &H06"))
+
+        Line.Controller.Kill()
+        Line.Controller.WaitForExit()
+        PCCOmmPortTimeOut = 1000
+        Dim started As Date = Now
+        Assert.Equal("Error !", Download()(1))
+        Assert.True((Now - started).TotalSeconds >= 1)
+        Line.StartController()
+
+        PCCommPortName = "COM:None"
+        Dim title As String = Nothing
+        Download(Sub(box)
+                     title = box.Text
+                     box.Close()
+                 End Sub)
+        Assert.Equal("Error", title)
+        PCCommPortName = "COM3"
+
+        Lay("DELAY=99")
+        Assert.Null(Download())
+    End Sub
+
+    ' J18: Compile's error codes -1 to -5, which keep the download window shut, and the ID card's 1..8 sent as 0..7.
+    <Theory>
+    <InlineData("START|FOO|END", -1)>
+    <InlineData("START|ON|END", -2)>
+    <InlineData("START|END=1|END", -2)>
+    <InlineData("START|ON=X|END", -3)>
+    <InlineData("START|ON=1.5|END", -3)>
+    <InlineData("START|DELAY=16|END", -4)>
+    <InlineData("START|ID=1|ID=8|END", 0)> ' and -5 past 250 codes
+    Public Sub CompileErrorCodesAndIdOffset(text As String, code As Integer)
+        Dim card = TestApp.Main.LorriRel
+        TestApp.Run(Sub() card.Compile(text.Replace("|", vbNewLine)))
+        Assert.Equal(code, card.Errorcode)
+        If code = 0 Then
+            Assert.Equal({&H4C, 0, &H4C, 7}, {CInt(card.CommandObjCode(2).CmdCodeNum), card.CommandObjCode(2).ParaCodeNum,
+                                              card.CommandObjCode(3).CmdCodeNum, card.CommandObjCode(3).ParaCodeNum})
+            TestApp.Run(Sub() card.Compile(String.Join(vbNewLine, Enumerable.Repeat("ON=1", 251))))
+            Assert.Equal({0, 251}, {card.Errorcode, card.TotalObjNum})
+            TestApp.Run(Sub() card.Compile(String.Join(vbNewLine, Enumerable.Repeat("ON=1", 252))))
+            Assert.Equal(-5, card.Errorcode)
+        End If
+    End Sub
+
+    ' J17: the Port dialog lists the COM names here (each a USB serial port to WMI's stand-in), and OK keeps the
+    ' chosen port, shown in the status bar, and the new time-out.
+    <Fact>
+    Public Sub PortDialogListsThePortsAndKeepsTheTimeOut()
+        File.WriteAllText("COM12", "")
+        Try
+            Dim listed As String() = Nothing
+            PCCommPortName = "COM12"
+            TestApp.WhenShown("FormLorriRel_SetPort",
+                Sub(f)
+                    Dim d = CType(f, LORRIREL.FormLorriRel_SetPort)
+                    listed = d.cmbStartCommPort.Items.Cast(Of Object).Select(Function(o) o.ToString()).ToArray()
+                    d.cmbStartCommPort.SelectedItem = "COM3"
+                    d.TrackBarTimeOut.Value = 5
+                    TestApp.CallMember(d, "btnOK_Click", d, EventArgs.Empty)
+                End Sub)
+            TestApp.Run(Sub() TestApp.CallMember(TestApp.Main, "iPort_ItemClick", Nothing, Nothing))
+            Assert.Equal({"COM12", "COM3"}, listed)
+            Assert.Equal({"COM3", "5000"}, {PCCommPortName, CStr(PCCOmmPortTimeOut)})
+            Assert.Equal("COM3", TestApp.Main.SB_PORT.Caption)
+            Assert.Equal("COM3", ChoiceBestCommPort())
+        Finally
+            File.Delete("COM12")
+        End Try
+    End Sub
+
+End Class
