@@ -112,7 +112,7 @@ Public Class RobotTests
         Assert.Null(Download())
     End Sub
 
-    ' J18: Compile's error codes -1 to -5, which keep the download window shut, and the ID card's 1..8 sent as 0..7.
+    ' J18: Compile's error codes -1 to -4, -5 past 250 codes (with the good text), and the ID card's 1..8 sent as 0..7.
     <Theory>
     <InlineData("START|FOO|END", -1)>
     <InlineData("START|ON|END", -2)>
@@ -120,7 +120,7 @@ Public Class RobotTests
     <InlineData("START|ON=X|END", -3)>
     <InlineData("START|ON=1.5|END", -3)>
     <InlineData("START|DELAY=16|END", -4)>
-    <InlineData("START|ID=1|ID=8|END", 0)> ' and -5 past 250 codes
+    <InlineData("START|ID=1|ID=8|END", 0)>
     Public Sub CompileErrorCodesAndIdOffset(text As String, code As Integer)
         Dim card = TestApp.Main.LorriRel
         TestApp.Run(Sub() card.Compile(text.Replace("|", vbNewLine)))
