@@ -9,5 +9,7 @@ if [ -z "${DISPLAY:-}" ]; then
   sleep 2
 fi
 export MONO_IOMAP=all
+# The serial line to the robot is a pty (stubs/robot/start-robot.sh), which Mono opens only with this shim.
+export LD_PRELOAD="$here/stubs/robot/bin/ptyshim.so"
 cd "$here/bin"
 exec mono LORRIREL.exe "$@"
