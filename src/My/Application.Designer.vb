@@ -18,6 +18,7 @@ Namespace My
 
         Protected Overrides Sub OnCreateMainForm()
             Do Until Global.LORRIREL.ModuleLorriRel.ProgramStart
+                Global.System.Windows.Forms.Application.DoEvents()
                 Global.System.Threading.Thread.Sleep(50)
             Loop
             Me.MainForm = Global.LORRIREL.FormLorriRel_Main
