@@ -3,6 +3,20 @@
 ' form instances live.
 Imports System.Reflection
 Imports System.Threading
+Imports Xunit
+Imports Xunit.Abstractions
+
+' One program runs for all tests: they run one at a time, the start's own test first.
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+<Assembly: TestCollectionOrderer("LORRIREL.Tests.StartTestsFirst", "LORRIREL.Tests")>
+
+Public Class StartTestsFirst
+    Implements ITestCollectionOrderer
+
+    Public Function OrderTestCollections(ByVal collections As IEnumerable(Of ITestCollection)) As IEnumerable(Of ITestCollection) Implements ITestCollectionOrderer.OrderTestCollections
+        Return collections.OrderBy(Function(c) If(c.DisplayName.Contains("StartTests"), 0, 1))
+    End Function
+End Class
 
 Public NotInheritable Class TestApp
 
@@ -35,7 +49,18 @@ Public NotInheritable Class TestApp
             Catch ex As InvalidOperationException
             End Try
         Loop
-        TheForm.Invoke(New Action(Sub() Application.DoEvents()))
+        ' The form's Load pumps messages (DoEvents) while it lays out the new program: wait till it has ended.
+        Do While CBool(TheForm.Invoke(New Func(Of Boolean)(Function() New StackTrace().GetFrames().Any(Function(f) f.GetMethod().Name = "FormLorriRel_Main_Load"))))
+            Thread.Sleep(100)
+        Loop
+    End Sub
+
+    ''' <summary>A new program (START linked to END), as the ribbon's New makes it, with nothing to save.</summary>
+    Public Shared Sub NewProgram()
+        Run(Sub()
+                Main.DiagramModified = False
+                CallMember(Main, "NewLorriRelProgram")
+            End Sub)
     End Sub
 
     ''' <summary>Runs a step on the program's UI thread.</summary>
