@@ -11,6 +11,7 @@ Public Class UpdateRun
     Public ReadOnly Home As String = Application.StartupPath
     Private ReadOnly Served As String = Path.Combine(Path.GetTempPath(), "lorrirel-served-" & Guid.NewGuid().ToString("N"))
     Private ReadOnly Server As Process
+    Private ReadOnly OldProxy As IWebProxy = WebRequest.DefaultWebProxy
 
     Public Sub New()
         ' Served: a list whose version is not newer (no offer), three sections, and their files.
@@ -73,6 +74,8 @@ Public Class UpdateRun
 
     Public Sub Dispose() Implements IDisposable.Dispose
         If Not Server.HasExited Then Server.Kill()
+        WebRequest.DefaultWebProxy = OldProxy
+        File.Delete(InHome("../upd-escape.txt"))
         For Each d In {"upd-new", "upd-same", "upd-out", "../upd-away"}
             Directory.Delete(InHome(d), True)
         Next
