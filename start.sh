@@ -9,5 +9,6 @@ if [ -z "${DISPLAY:-}" ]; then
   sleep 2
 fi
 export MONO_IOMAP=all
+export PATH="$here/stubs/browser:$PATH"   # iexplore.exe stand-in for the maker's site
 cd "$here/bin"
 exec mono LORRIREL.exe "$@"
