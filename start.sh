@@ -10,5 +10,7 @@ if [ -z "${DISPLAY:-}" ]; then
 fi
 export MONO_IOMAP=all
 export PATH="$here/stubs/browser:$PATH"   # iexplore.exe stand-in for the maker's site
+# The serial line to the robot is a pty (stubs/robot/start-robot.sh), which Mono opens only with this shim.
+export LD_PRELOAD="$here/stubs/robot/bin/ptyshim.so"
 cd "$here/bin"
 exec mono LORRIREL.exe "$@"
