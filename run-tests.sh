@@ -21,7 +21,7 @@ if [ -z "${DISPLAY:-}" ]; then
 fi
 cd bin
 set +e
-LD_PRELOAD="$(cd .. && pwd)/stubs/robot/bin/ptyshim.so" MONO_IOMAP=all mono xunit.console.exe LORRIREL.Tests.dll -noshadow | tee ../test-output.txt
+LD_PRELOAD="$(cd .. && pwd)/stubs/robot/bin/ptyshim.so" MONO_IOMAP=all http_proxy=http://127.0.0.1:1 mono xunit.console.exe LORRIREL.Tests.dll -noshadow | tee ../test-output.txt
 rc=${PIPESTATUS[0]}
 set -e
 summary=$(grep -Eo 'Total: [0-9]+, Errors: [0-9]+, Failed: [0-9]+, Skipped: [0-9]+' ../test-output.txt | tail -1)
