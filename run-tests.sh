@@ -24,9 +24,7 @@ set +e
 LD_PRELOAD="$(cd .. && pwd)/stubs/robot/bin/ptyshim.so" MONO_IOMAP=all http_proxy=http://127.0.0.1:1 mono xunit.console.exe LORRIREL.Tests.dll -noshadow | tee ../test-output.txt
 rc=${PIPESTATUS[0]}
 set -e
-summary=$(grep -Eo 'Total: [0-9]+, Errors: [0-9]+, Failed: [0-9]+, Skipped: [0-9]+' ../test-output.txt | tail -1)
-if [ -n "$summary" ]; then
-  read -r total errors failed skipped < <(echo "$summary" | grep -Eo '[0-9]+' | tr '\n' ' ')
-  echo "tests: $((total - errors - failed - skipped)) passed, $((failed + errors)) failed, $skipped skipped"
-fi
+# The plain closing line: "N passed, N failed".
+grep -Eo 'Total: [0-9]+, Errors: [0-9]+, Failed: [0-9]+, Skipped: [0-9]+' ../test-output.txt | tail -1 |
+  awk -F'[:,] *' '{ print "tests: " $2 - $4 - $6 - $8 " passed, " $4 + $6 " failed, " $8 " skipped" }'
 exit "$rc"
