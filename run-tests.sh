@@ -4,13 +4,17 @@
 set -euo pipefail
 cd "$(dirname "$0")"
 need=()
-for p in mono-complete xvfb xdotool socat gcc libx11-dev fp-utils x11-utils; do
+for p in mono-complete xvfb xdotool socat gcc libx11-dev fp-utils x11-utils cups printer-driver-cups-pdf; do
   dpkg -s "$p" >/dev/null 2>&1 || need+=("$p")
 done
 if [ ${#need[@]} -gt 0 ]; then
   apt-get update
   DEBIAN_FRONTEND=noninteractive apt-get install -y "${need[@]}"
 fi
+# A CUPS PDF printer as the default printer, for Print (PDFs land in ~/PDF).
+pgrep -x cupsd >/dev/null || cupsd
+lpstat -p PDF >/dev/null 2>&1 || lpadmin -p PDF -v cups-pdf:/ -E -m lsb/usr/cups-pdf/CUPS-PDF_opt.ppd
+lpadmin -d PDF
 dotnet build LORRIREL.slnx
 if [ -z "${DISPLAY:-}" ]; then
   Xvfb :99 -screen 0 1280x1024x24 >/dev/null 2>&1 &

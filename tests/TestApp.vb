@@ -49,8 +49,11 @@ Public NotInheritable Class TestApp
             Catch ex As InvalidOperationException
             End Try
         Loop
-        ' The form's Load pumps messages (DoEvents) while it lays out the new program: wait till it has ended.
-        Do While CBool(TheForm.Invoke(New Func(Of Boolean)(Function() New StackTrace().GetFrames().Any(Function(f) f.GetMethod().Name = "FormLorriRel_Main_Load"))))
+        ' Wait till the form's Load has ended, on the UI thread: Load pumps messages (DoEvents) while it lays out
+        ' the new program, and Mono runs an Invoke on the caller's thread while it makes the form's handle anew.
+        Do Until CBool(TheForm.Invoke(New Func(Of Boolean)(
+            Function() Thread.CurrentThread Is ui AndAlso TheForm.Text.StartsWith("AlleRio-Card V2 :") AndAlso
+                       Not New StackTrace().GetFrames().Any(Function(f) f.GetMethod().Name = "FormLorriRel_Main_Load"))))
             Thread.Sleep(100)
         Loop
     End Sub
