@@ -6,18 +6,6 @@ Imports Xunit
 
 Public Class DialogTests
 
-    ' Under Mono the main window has no owning thread for a moment after TestApp finds it; TestApp.Run's Invoke then
-    ' runs the step on the calling thread, where My.Forms holds other default instances. Wait till it has one, and
-    ' till its Load has ended.
-    Public Sub New()
-        Do Until TestApp.Main.InvokeRequired
-            Threading.Thread.Sleep(50)
-        Loop
-        Do While TestApp.Run(Function() New StackTrace().GetFrames().Any(Function(f) f.GetMethod().Name = "FormLorriRel_Main_Load"))
-            Threading.Thread.Sleep(100)
-        Loop
-    End Sub
-
     ' J6: a double click on a DELAY card opens XtraFuncDelay preset to the card's value; Cancel leaves the card as it
     ' was, OK rewrites it with the value chosen.
     <Fact>
