@@ -51,6 +51,7 @@ Public Class RobotTests
 
     Public Sub New(line As RobotLine)
         Me.Line = line
+        TestApp.Run(Sub() Application.DoEvents()) ' the program started, its settings read, before a test sets its own
     End Sub
 
     ' Download from the ribbon: the window's size and answer after pressing Download, or Nothing if no window opened.
@@ -70,9 +71,9 @@ Public Class RobotTests
 
     ' A new program with the given cards between START and END.
     Private Shared Sub Lay(ParamArray cards As String())
+        TestApp.NewProgram()
         TestApp.Run(
             Sub()
-                TestApp.CallMember(TestApp.Main, "NewLorriRelProgram")
                 For i As Integer = 0 To cards.Length - 1
                     TestApp.CallMember(TestApp.Main, "InsertCard", cards(i), TestApp.Main.Diagram.FindNode(CStr(i + 1)).OutgoingLinks(0))
                 Next
