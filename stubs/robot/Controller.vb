@@ -13,6 +13,8 @@ Module Controller
         End If
         Using sp As New SerialPort(args(0), 4800)
             sp.Open()
+            ' What was sent while the controller was off is lost, as on a real line.
+            sp.DiscardInBuffer()
             Console.WriteLine("Robot controller on " & args(0) & " at 4800 baud")
             Do
                 sp.ReadTimeout = SerialPort.InfiniteTimeout
