@@ -32,7 +32,7 @@ Public Class DiagramTests
         TestApp.NewProgram()
     End Sub
 
-    ' A new program with the given cards between START and END, as RobotTests lays them.
+    ' Lays the given cards one after another behind START (as RobotTests does), each by InsertCard.
     Private Shared Sub Lay(ParamArray cards As String())
         TestApp.Run(Sub()
                         For i As Integer = 0 To cards.Length - 1
@@ -159,7 +159,7 @@ Public Class DiagramTests
         Assert.NotNull(Boxed)
         Assert.Equal("START|END", Chain())
         Assert.False(M.DiagramModified)
-        Assert.Equal(1, HistoryStep)
+        Assert.Equal(1L, HistoryStep)
     End Sub
 
     ' J4: a drop on a link opens the card's dialog; OK inserts the card there, numbered, laid out and kept as a
@@ -184,7 +184,7 @@ Public Class DiagramTests
     <Fact>
     Public Sub PressThenClickLinkPlacesCard()
         Press(M.cRnd)
-        Assert.Equal(Say(142), M.SB_Buffer.Caption)
+        Assert.Equal(Say(100 + 42), M.SB_Buffer.Caption) ' the hint of card 42, RANDOM
         TestApp.Run(Sub() TestApp.CallMember(M, "Diagram_LinkClicked", M.Diagram, New LinkEventArgs(LinkFrom("1"), MouseButtons.Left)))
         Assert.Equal("START|RANDOM|END", Chain())
         Assert.Equal(Say(1), M.SB_Buffer.Caption)
@@ -251,13 +251,12 @@ Public Class DiagramTests
     <Fact>
     Public Sub UndoAndRedoStopAtTheEnds()
         Lay("ON=1", "DELAY=5")
-        Dim steps = {"START|ON=1|DELAY=5|END", "START|ON=1|END", "START|END", "START|END"}
-        For Each expected In steps.Skip(1)
+        For Each expected In {"START|ON=1|END", "START|END", "START|END"}
             Click("iUndo_ItemClick")
             Assert.Equal(expected, Chain())
         Next
         Assert.Equal(1L, HistoryCurrent)
-        For Each expected In steps.Reverse().Skip(2).Concat({steps(0)})
+        For Each expected In {"START|ON=1|END", "START|ON=1|DELAY=5|END", "START|ON=1|DELAY=5|END"}
             Click("iRedo_ItemClick")
             Assert.Equal(expected, Chain())
         Next
