@@ -168,7 +168,7 @@ Module ModuleLorriRel
     Path = Path & "history"
     ' The counter goes up before the file is named, so the first snapshot is ".1". Slot ".0"
     ' belongs to SaveCurrent.
-    HistoryStep = HistoryStep + 1
+    HistoryStep = HistoryCurrent + 1
     ' Saving always moves the current position to the newest step. Steps above the old position
     ' can no longer be reached by redo and get overwritten.
     HistoryCurrent = HistoryStep

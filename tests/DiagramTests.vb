@@ -10,18 +10,8 @@ Imports LORRIREL.ModuleLorriRel
 Public Class DiagramTests
     Implements IDisposable
 
-    Private Shared ReadOnly M As LORRIREL.FormLorriRel_Main = UiReady(TestApp.Main)
+    Private Shared ReadOnly M As LORRIREL.FormLorriRel_Main = TestApp.Main
     Private Shared Boxed As String
-
-    ' Mono tells the window's thread only once its Load has ended; until then Invoke (TestApp.Run) runs a step on the
-    ' calling thread, and TestApp.Main can hand the window over that early: wait till steps go to the window's thread.
-    Private Shared Function UiReady(form As LORRIREL.FormLorriRel_Main) As LORRIREL.FormLorriRel_Main
-        Dim deadline As Date = Now.AddSeconds(60)
-        Do Until form.InvokeRequired OrElse Now > deadline
-            Threading.Thread.Sleep(100)
-        Loop
-        Return form
-    End Function
 
     Public Sub New()
         TestApp.NewProgram()
@@ -268,6 +258,14 @@ Public Class DiagramTests
                     End Sub)
         Assert.Equal(3L, HistoryStep)
         Assert.False(File.Exists(Path.Combine(Application.StartupPath, "history", "allerio_card_history.4")))
+
+        ' A change made after an undo is the step after the one it was made on, and undo goes back to that one.
+        Click("iUndo_ItemClick")
+        Click("iUndo_ItemClick")
+        Lay("OFF=2")
+        Click("iUndo_ItemClick")
+        Assert.Equal("START|END", Chain())
+        Assert.Equal(2L, HistoryStep)
     End Sub
 
     ' J10, J11: Save As writes the .tcard named in its dialog, Save then writes it again without asking, and Open
