@@ -113,6 +113,24 @@ Public Class RobotTests
         Assert.Null(Download())
     End Sub
 
+    ' J19: the Servo 1 dialog of a dropped SERVO1 card moves the servo as its slider moves, and releases it on close.
+    <Fact>
+    Public Sub ServoDialogMovesTheServoLiveAndReleasesIt()
+        PCCommPortName = "COM3"
+        Lay()
+        TestApp.WhenShown("XtraFuncServo1",
+            Sub(f)
+                Dim d = CType(f, LORRIREL.XtraFuncServo1)
+                d.servo.Value = 8
+                TestApp.CallMember(d, "btnOK_Click", d, EventArgs.Empty)
+            End Sub)
+        TestApp.Run(Sub() TestApp.CallMember(TestApp.Main, "CreateServo1", TestApp.Main.Diagram.FindNode("1").OutgoingLinks(0)))
+        Assert.True(Line.Printed("Servo 1 to position 8"))
+        Assert.True(Line.Printed("Servo 1 released"))
+        Assert.Equal("START|SERVO1=8|END|", TestApp.Run(Function() TestApp.Main.LorriRel.MakeCardToCommandString()).Replace(vbNewLine, "|"))
+        TestApp.NewProgram()
+    End Sub
+
     ' J18: Compile's error codes -1 to -4, -5 past 250 codes (with the good text), and the ID card's 1..8 sent as 0..7.
     <Theory>
     <InlineData("START|FOO|END", -1)>
