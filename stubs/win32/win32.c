@@ -240,6 +240,8 @@ int LockWindowUpdate(int hwnd)
 
 static Display *display;
 static int ctrl_down;
+static void *doevents;
+static void *(*invoke)(void *, void *, void **, void **);
 
 /* Windows virtual-key codes (those the program sends) as X keysyms. */
 static KeySym vk_to_keysym(int vk)
@@ -251,34 +253,32 @@ static KeySym vk_to_keysym(int vk)
     return NoSymbol;
 }
 
-/* SendMessage returns once the window has handled the message: let Mono's Windows Forms take the
- * event from X now, through Application.DoEvents, called with Mono's embedding API. */
-static void pump_messages(void)
+/* Under Mono, through its embedding API: Windows Forms' own X connection (XplatUIX11.DisplayHandle)
+ * and Application.DoEvents. Sending on that connection and syncing puts the event in Mono's queue,
+ * and DoEvents then handles it, so SendMessage returns once the window has handled the message.
+ * Elsewhere a connection of our own is opened and nothing is pumped. */
+static void find_mono(void)
 {
-    static void *method;
-    void *(*assembly_load)(const char *, int *);
-    void *(*get_image)(void *);
-    void *(*class_from_name)(void *, const char *, const char *);
-    void *(*method_from_name)(void *, const char *, int);
-    void *(*invoke)(void *, void *, void **, void **);
-    void *exc = NULL;
+    void *(*assembly_load)(const char *, int *) = dlsym(RTLD_DEFAULT, "mono_assembly_load_with_partial_name");
+    void *(*get_image)(void *) = dlsym(RTLD_DEFAULT, "mono_assembly_get_image");
+    void *(*class_from_name)(void *, const char *, const char *) = dlsym(RTLD_DEFAULT, "mono_class_from_name");
+    void *(*method_from_name)(void *, const char *, int) = dlsym(RTLD_DEFAULT, "mono_class_get_method_from_name");
+    void *(*field_from_name)(void *, const char *) = dlsym(RTLD_DEFAULT, "mono_class_get_field_from_name");
+    void *(*domain_get)(void) = dlsym(RTLD_DEFAULT, "mono_domain_get");
+    void *(*class_vtable)(void *, void *) = dlsym(RTLD_DEFAULT, "mono_class_vtable");
+    void (*static_get)(void *, void *, void *) = dlsym(RTLD_DEFAULT, "mono_field_static_get_value");
+    void *assembly, *image, *klass, *field;
 
     invoke = dlsym(RTLD_DEFAULT, "mono_runtime_invoke");
-    if (!invoke) return;
-    if (!method) {
-        void *assembly, *klass;
-        assembly_load = dlsym(RTLD_DEFAULT, "mono_assembly_load_with_partial_name");
-        get_image = dlsym(RTLD_DEFAULT, "mono_assembly_get_image");
-        class_from_name = dlsym(RTLD_DEFAULT, "mono_class_from_name");
-        method_from_name = dlsym(RTLD_DEFAULT, "mono_class_get_method_from_name");
-        if (!assembly_load || !get_image || !class_from_name || !method_from_name) return;
-        assembly = assembly_load("System.Windows.Forms", NULL);
-        if (!assembly) return;
-        klass = class_from_name(get_image(assembly), "System.Windows.Forms", "Application");
-        if (klass) method = method_from_name(klass, "DoEvents", 0);
-        if (!method) return;
-    }
-    invoke(method, NULL, NULL, &exc);
+    if (!invoke || !assembly_load || !get_image || !class_from_name || !method_from_name ||
+        !field_from_name || !domain_get || !class_vtable || !static_get) return;
+    if (!(assembly = assembly_load("System.Windows.Forms", NULL))) return;
+    image = get_image(assembly);
+    if ((klass = class_from_name(image, "System.Windows.Forms", "Application")))
+        doevents = method_from_name(klass, "DoEvents", 0);
+    if ((klass = class_from_name(image, "System.Windows.Forms", "XplatUIX11")) &&
+        (field = field_from_name(klass, "DisplayHandle")))
+        static_get(class_vtable(domain_get(), klass), field, &display);
 }
 
 int SendMessageA(int hwnd, int msg, int wparam, const char *lparam)
@@ -292,6 +292,7 @@ int SendMessageA(int hwnd, int msg, int wparam, const char *lparam)
     if (msg != WM_KEYDOWN && msg != WM_KEYUP) return 0;
     sym = vk_to_keysym((int)wparam);
     if (sym == NoSymbol) return 0;
+    if (!display) find_mono();
     if (!display && !(display = XOpenDisplay(NULL))) return 0;
     memset(&ev, 0, sizeof ev);
     ev.type = msg == WM_KEYDOWN ? KeyPress : KeyRelease;
@@ -307,6 +308,9 @@ int SendMessageA(int hwnd, int msg, int wparam, const char *lparam)
     /* An empty event mask sends it to the client that made the window: the program. */
     XSendEvent(display, ev.window, False, 0, (XEvent *)&ev);
     XSync(display, False);
-    pump_messages();
+    if (doevents) {
+        void *exc = NULL;
+        invoke(doevents, NULL, NULL, &exc);
+    }
     return 0;
 }
