@@ -4,13 +4,17 @@
 set -euo pipefail
 cd "$(dirname "$0")"
 need=()
-for p in mono-complete xvfb xdotool socat gcc libx11-dev fp-utils x11-utils; do
+for p in mono-complete xvfb xdotool socat gcc libx11-dev fp-utils x11-utils cups printer-driver-cups-pdf; do
   dpkg -s "$p" >/dev/null 2>&1 || need+=("$p")
 done
 if [ ${#need[@]} -gt 0 ]; then
   apt-get update
   DEBIAN_FRONTEND=noninteractive apt-get install -y "${need[@]}"
 fi
+# A CUPS PDF printer as the default printer, for Print (PDFs land in ~/PDF).
+pgrep -x cupsd >/dev/null || cupsd
+lpstat -p PDF >/dev/null 2>&1 || lpadmin -p PDF -v cups-pdf:/ -E -m lsb/usr/cups-pdf/CUPS-PDF_opt.ppd
+lpadmin -d PDF
 dotnet build LORRIREL.slnx
 if [ -z "${DISPLAY:-}" ]; then
   Xvfb :99 -screen 0 1280x1024x24 >/dev/null 2>&1 &
@@ -21,12 +25,10 @@ if [ -z "${DISPLAY:-}" ]; then
 fi
 cd bin
 set +e
-MONO_IOMAP=all mono xunit.console.exe LORRIREL.Tests.dll -noshadow | tee ../test-output.txt
+LD_PRELOAD="$(cd .. && pwd)/stubs/robot/bin/ptyshim.so" MONO_IOMAP=all http_proxy=http://127.0.0.1:1 mono xunit.console.exe LORRIREL.Tests.dll -noshadow | tee ../test-output.txt
 rc=${PIPESTATUS[0]}
 set -e
-summary=$(grep -Eo 'Total: [0-9]+, Errors: [0-9]+, Failed: [0-9]+, Skipped: [0-9]+' ../test-output.txt | tail -1)
-if [ -n "$summary" ]; then
-  read -r total errors failed skipped < <(echo "$summary" | grep -Eo '[0-9]+' | tr '\n' ' ')
-  echo "tests: $((total - errors - failed - skipped)) passed, $((failed + errors)) failed, $skipped skipped"
-fi
+# The plain closing line: "N passed, N failed".
+grep -Eo 'Total: [0-9]+, Errors: [0-9]+, Failed: [0-9]+, Skipped: [0-9]+' ../test-output.txt | tail -1 |
+  awk -F'[:,] *' '{ print "tests: " $2 - $4 - $6 - $8 " passed, " $4 + $6 " failed, " $8 " skipped" }'
 exit "$rc"
