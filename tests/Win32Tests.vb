@@ -26,7 +26,8 @@ Public Class Win32Tests
 
     ' J24: SaveINI writes the window, palette, port and time-out to allerio.ini; LoadINI brings them back. Both work on
     ' the form that My.Forms gives on the thread they run on, so that form is the one checked. A window's new bounds
-    ' come back from X a moment later, hence the waits; its size coming back is seen by hand (README), not here.
+    ' come back from X a moment later, hence the waits; without a window manager Mono reports a size with assumed
+    ' borders, so the size is checked in the file, and its coming back across a restart by hand.
     <Fact>
     Public Sub SaveIniThenLoadIniBringsSettingsBack()
         Dim path As String = IO.Path.Combine(TestApp.Run(Function() Application.StartupPath), "allerio.ini")
@@ -80,9 +81,10 @@ Public Class Win32Tests
 
     ' J7: ribbon Remove sends the Delete key to the diagram view (focused, as a click on a card leaves it): a card
     ' goes, START stays with a message. The key is handled by the view's own thread, so the test waits for it.
-    <Fact(Skip:="unsteady under the test fixture: TestApp.Run steps may run off the view's thread (see the report)")>
+    <Fact>
     Public Sub RibbonRemoveDeletesACardAndRefusesStart()
         Dim form = TestApp.Main
+        TestApp.NewProgram()
         Dim message As String = Nothing
         Dim remove = Sub(tag As String)
                          TestApp.Run(Sub()
