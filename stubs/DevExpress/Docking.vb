@@ -1,6 +1,7 @@
 ' Stand-in for DevExpress.XtraBars.Docking: DockManager (keeps the form's bars outermost), DockPanel
 ' (a docked panel with a caption bar; a Tabbed one shows one child panel at a time, with tabs at the
-' bottom) and ControlContainer (the panel's content area). No close button is shown.
+' bottom, and a splitter at the inner edge of one docked at a side) and ControlContainer (the panel's content
+' area). No close button is shown.
 Imports System.ComponentModel
 Imports DevExpress.Skins
 
@@ -67,6 +68,12 @@ Namespace DevExpress.XtraBars.Docking
             If Form Is Nothing Then Return
             For Each panel As DockPanel In RootPanels
                 If panel.Parent Is Nothing Then Form.Controls.Add(panel)
+                ' A panel docked at a side is widened by dragging its inner edge.
+                If panel.Dock = DockingStyle.Left OrElse panel.Dock = DockingStyle.Right Then
+                    Dim edge As New Splitter With {.Dock = CType(panel, Control).Dock, .BackColor = BlackSkin.Back}
+                    Form.Controls.Add(edge)
+                    Form.Controls.SetChildIndex(edge, Form.Controls.GetChildIndex(panel))
+                End If
             Next
             For Each c As Control In Form.Controls.Cast(Of Control)().ToList()
                 If TopZIndexControls.Contains(c.GetType().FullName) Then c.SendToBack()
