@@ -22,6 +22,7 @@ Public NotInheritable Class TestApp
 
     Private Shared ReadOnly Gate As New Object
     Private Shared TheForm As LORRIREL.FormLorriRel_Main
+    Private Shared UiThread As Thread
 
     ''' <summary>The main window, started on first use.</summary>
     Public Shared ReadOnly Property Main As LORRIREL.FormLorriRel_Main
@@ -35,6 +36,9 @@ Public NotInheritable Class TestApp
 
     Private Shared Sub Start()
         Dim ui As New Thread(Sub() LORRIREL.My.MyProject.Application.Run(New String() {}))
+        UiThread = ui
+        AddHandler AppDomain.CurrentDomain.DomainUnload, AddressOf Finish
+        AddHandler AppDomain.CurrentDomain.ProcessExit, AddressOf Finish
         ui.SetApartmentState(ApartmentState.STA)
         ui.IsBackground = True
         ui.Start()
@@ -56,6 +60,19 @@ Public NotInheritable Class TestApp
                        Not New StackTrace().GetFrames().Any(Function(f) f.GetMethod().Name = "FormLorriRel_Main_Load"))))
             Thread.Sleep(100)
         Loop
+    End Sub
+
+    ''' <summary>After the tests: the program ends as its Exit ends it, with nothing to save, so the test process can end.</summary>
+    Private Shared Sub Finish(ByVal sender As Object, ByVal e As EventArgs)
+        If TheForm Is Nothing OrElse TheForm.IsDisposed Then Return
+        Try
+            TheForm.Invoke(New Action(Sub()
+                                          TheForm.DiagramModified = False
+                                          TheForm.Close()
+                                      End Sub))
+            UiThread.Join(10000)
+        Catch ex As Exception
+        End Try
     End Sub
 
     ''' <summary>A new program (START linked to END), as the ribbon's New makes it, with nothing to save.</summary>
@@ -107,7 +124,12 @@ Public NotInheritable Class TestApp
                 Dim deadline As Date = Now.AddSeconds(20)
                 Do While Now < deadline
                     Thread.Sleep(100)
-                    Dim found As Form = Run(Function() Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(f) f.GetType().Name = typeName AndAlso f.Visible))
+                    Dim found As Form
+                    Try
+                        found = Run(Function() Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(f) f.GetType().Name = typeName AndAlso f.Visible))
+                    Catch ex As InvalidOperationException
+                        Exit Sub ' the program has ended
+                    End Try
                     If found IsNot Nothing Then
                         Main.BeginInvoke(New Action(Sub() action(found)))
                         Exit Sub
