@@ -4,7 +4,7 @@
 set -euo pipefail
 cd "$(dirname "$0")"
 need=()
-for p in mono-complete xvfb xdotool socat gcc libx11-dev fp-utils x11-utils cups printer-driver-cups-pdf; do
+for p in mono-complete xvfb xdotool socat gcc libc6-dev libx11-dev fp-utils x11-utils cups printer-driver-cups-pdf fonts-nanum; do
   dpkg -s "$p" >/dev/null 2>&1 || need+=("$p")
 done
 if [ ${#need[@]} -gt 0 ]; then
