@@ -23,6 +23,9 @@ if [ -z "${DISPLAY:-}" ]; then
   export DISPLAY=:99
   sleep 2
 fi
+# Mono's file dialog opens in the folder it last used, and stops on a message where that folder is gone (the
+# save test's folder is removed after it): forget it, so the dialog opens as on a new machine.
+rm -f "$HOME/.mono/mwf_config"
 cd bin
 set +e
 LD_PRELOAD="$(cd .. && pwd)/stubs/robot/bin/ptyshim.so" MONO_IOMAP=all http_proxy=http://127.0.0.1:1 mono xunit.console.exe LORRIREL.Tests.dll -noshadow | tee ../test-output.txt

@@ -108,12 +108,6 @@ Public NotInheritable Class TestApp
         Throw New MissingMethodException(t.Name, name)
     End Function
 
-    ''' <summary>Reads a field of the program by name, private ones too.</summary>
-    Public Shared Function FieldOf(ByVal target As Object, ByVal name As String) As Object
-        Dim flags As BindingFlags = BindingFlags.Instance Or BindingFlags.Public Or BindingFlags.NonPublic
-        Return target.GetType().GetField(name, flags).GetValue(target)
-    End Function
-
     ''' <summary>
     ''' Waits, on a thread of its own, for a window whose type is named typeName (a dialog, or Mono's
     ''' MessageBoxForm) to show, then answers it with action on the UI thread.
