@@ -31,8 +31,10 @@ Public Class PolledSerialPort
         End Try
     End Sub
 
+    ' Close() comes here too, with the port still open, and the port may be opened again: only a port disposed while
+    ' closed (its form's components) stops polling.
     Protected Overrides Sub Dispose(disposing As Boolean)
-        If disposing Then watch.Dispose()
+        If disposing AndAlso Not IsOpen Then watch.Dispose()
         MyBase.Dispose(disposing)
     End Sub
 End Class

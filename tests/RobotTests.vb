@@ -81,7 +81,7 @@ Public Class RobotTests
     End Sub
 
     ' J18: the frame the controller receives (pairs and checksum &HD5 = low byte of 3+4+&H30+0+&H32+1+&H35+5+&H31+0)
-    ' and its answer shown; the time-out with the controller stopped; the port error with no port; and a card out of
+    ' and its answer shown, again on a second download in the same run; the time-out with the controller stopped; the port error with no port; and a card out of
     ' its range opens no download window.
     <Fact>
     Public Sub DownloadSendsTheFrameAndShowsTheAnswer()
@@ -91,6 +91,7 @@ Public Class RobotTests
         Assert.Equal({"4 Cards", "Success"}, Download())
         Assert.True(Line.Printed("Frame of 4 pairs: (&H30,0) (&H32,1) (&H35,5) (&H31,0)"))
         Assert.True(Line.Printed("Checksum &HD5 good, answered &H06"))
+        Assert.Equal({"4 Cards", "Success"}, Download())
 
         Line.Controller.Kill()
         Line.Controller.WaitForExit()
