@@ -115,7 +115,7 @@ Partial Public Class FormLorriRel_Main
                             InStr(cardCommand, "아니면") Or InStr(cardCommand, "ELSE") Or InStr(cardCommand, "でなければ") Or
                             InStr(cardCommand, "초과") Or InStr(cardCommand, "OVER") Or InStr(cardCommand, "以上") Or
                             InStr(cardCommand, "미만") Or InStr(cardCommand, "UNDER") Or InStr(cardCommand, "以下") Or
-                            InStr(cardCommand, "또는") Or InStr(cardCommand, "OR") Or InStr(cardCommand, "または") Then
+                            InStr(cardCommand, "또는") Or InStr(cardCommand, "OR") = 1 Or InStr(cardCommand, "または") Then
                                 alone_if = False
                                 Exit For
                             End If

@@ -169,6 +169,19 @@ Public Class DiagramTests
         Assert.Equal(5, TestApp.Run(Function() M.Diagram.Nodes.Count))
     End Sub
 
+    ' J4's rule for conditions: a dropped If gets its ENDIF, also below a FOR ... NEXT (whose name holds "OR"), but none
+    ' below an IF still open.
+    <Fact>
+    Public Sub DroppedIfGetsItsEndIfUnlessAnIfIsOpen()
+        Ok("XtraFuncFor", Sub(f) CType(f, LORRIREL.XtraFuncFor).cbCount.SelectedIndex = 2)
+        Drop("For", OnLinkFrom("1"))
+        For Each slot In {"3", "4"}
+            Ok("XtraFuncIf", Sub(f) CType(f, LORRIREL.XtraFuncIf).cbValue.SelectedIndex = 1)
+            Drop("If", OnLinkFrom(slot))
+        Next
+        Assert.Equal("START|FOR=3|Next|IF=1|IF=1|EndIf|END", Chain())
+    End Sub
+
     ' J5: pressing a palette item leaves its card waiting in the status bar; a click on a link places it there and
     ' clears the wait, so a second click places nothing. The Random card, whose palette name once missed the table.
     <Fact>
