@@ -12,5 +12,6 @@ export MONO_IOMAP=all
 export PATH="$here/stubs/browser:$PATH"   # iexplore.exe stand-in for the maker's site
 # The serial line to the robot is a pty (stubs/robot/start-robot.sh), which Mono opens only with this shim.
 export LD_PRELOAD="$here/stubs/robot/bin/ptyshim.so"
+[ $# -eq 1 ] && set -- "$(realpath -m -- "$1")"   # the file named from where start.sh was run
 cd "$here/bin"
 exec mono LORRIREL.exe "$@"
