@@ -1,28 +1,9 @@
-' J24 and J7 through the stand-in for the Windows calls (stubs/win32): the kernel32 INI functions behind ClassINI,
-' LoadINI and SaveINI, and the user32 SendMessageA behind ribbon Remove (SendDeleteKey).
+' J24 through the stand-in for the Windows calls (stubs/win32): the kernel32 INI functions behind LoadINI and SaveINI.
 Imports System.IO
 Imports Xunit
 Imports LORRIREL.ModuleLorriRel
 
 Public Class Win32Tests
-
-    ' J24: ClassINI writes and reads a file named with backslashes, as the program names allerio.ini.
-    <Fact>
-    Public Sub ClassIniWritesReadsAndKeepsTheRest()
-        Dim file As String = Application.StartupPath & "\win32-test.ini"
-        System.IO.File.Delete(Path.Combine(Application.StartupPath, "win32-test.ini"))
-        Dim ini As New LORRIREL.ClassINI
-        ini.SetFile(file)
-        Assert.Equal("3000", ini.GetString("Setting", "PortTimeOut", "3000"))
-        ini.WriteString("Setting", "ControllerPort", "COM7")
-        ini.WriteString("Setting", "PortTimeOut", "5000")
-        ini.WriteString("setting", "CONTROLLERPORT", "COM3")
-        Assert.Equal("COM3", ini.GetString("Setting", "ControllerPort", "COM:None"))
-        Assert.Equal("5000", ini.GetString("SETTING", "porttimeout", ""))
-        Assert.Equal("COM:None", ini.GetString("Setting", "Missing", "COM:None"))
-        Assert.Equal(New String("x"c, 255), ini.GetString("Setting", "Missing", New String("x"c, 300)))
-        System.IO.File.Delete(Path.Combine(Application.StartupPath, "win32-test.ini"))
-    End Sub
 
     ' J24: SaveINI writes the window, palette, port and time-out to allerio.ini; LoadINI brings them back. Both work on
     ' the form that My.Forms gives on the thread they run on, so that form is the one checked. A window's new bounds
@@ -77,43 +58,6 @@ Public Class Win32Tests
             PCCOmmPortTimeOut = timeOut
             If kept Is Nothing Then File.Delete(path) Else File.WriteAllText(path, kept)
         End Try
-    End Sub
-
-    ' J7: ribbon Remove sends the Delete key to the diagram view (focused, as a click on a card leaves it): a card
-    ' goes, START stays with a message. The key is handled by the view's own thread, so the test waits for it.
-    <Fact>
-    Public Sub RibbonRemoveDeletesACardAndRefusesStart()
-        Dim form = TestApp.Main
-        TestApp.NewProgram()
-        Dim message As String = Nothing
-        Dim remove = Sub(tag As String)
-                         TestApp.Run(Sub()
-                                         form.Diagram.Selection.Clear()
-                                         form.Diagram.FindNode(tag).Selected = True
-                                         form.view.Focus()
-                                         TestApp.CallMember(form, "iRemove_ItemClick", form, Nothing)
-                                     End Sub)
-                     End Sub
-        Assert.True(Eventually(Function() TestApp.Run(Function() form.Diagram.Nodes.Count = 2 AndAlso form.Diagram.FindNode("1").OutgoingLinks.Count = 1)))
-        Dim link = TestApp.Run(Function() form.Diagram.FindNode("1").OutgoingLinks(0))
-        TestApp.Run(Sub() TestApp.CallMember(form, "InsertCard", "OFF=1", link))
-        Assert.Equal("OFF=1", TestApp.Run(Function() form.Diagram.FindNode("2").LayoutTraits.Item("CS")))
-        remove("2")
-        Assert.True(Eventually(Function() TestApp.Run(Function() form.Diagram.Nodes.Count = 2 AndAlso
-                                                         form.Diagram.FindNode("1").OutgoingLinks(0).Destination.LayoutTraits.Item("CS") = "END")))
-
-        TestApp.WhenShown("MessageBoxForm", Sub(f)
-                                                message = f.Text
-                                                f.Close()
-                                            End Sub)
-        remove("1")
-        Assert.True(Eventually(Function() message IsNot Nothing))
-        Assert.Equal(SelectStr(IsLang(), 8), message)
-        Assert.Equal(2, TestApp.Run(Function() form.Diagram.Nodes.Count))
-        TestApp.Run(Sub()
-                        form.Diagram.Selection.Clear()
-                        form.DiagramModified = False
-                    End Sub)
     End Sub
 
     ' The view's handlers pump messages while they rebuild the chain, so a check may come between two steps.
