@@ -19,12 +19,7 @@ Public Class ProgramTests
 
     ' Waits for a file that a stand-in writes to hold text.
     Private Shared Function Recorded(ByVal file As String, ByVal text As String) As Boolean
-        Dim deadline As Date = Now.AddSeconds(10)
-        Do Until Now > deadline
-            If IO.File.Exists(file) AndAlso IO.File.ReadAllText(file).Contains(text) Then Return True
-            Threading.Thread.Sleep(100)
-        Loop
-        Return False
+        Return TestApp.Eventually(Function() IO.File.ReadAllText(file).Contains(text))
     End Function
 
     ' J12 and J13: a TAMI Studio program (a count low byte first at 25, then from 32 a command and a parameter, high

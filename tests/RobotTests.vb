@@ -29,14 +29,11 @@ Public Class RobotLine
 
     ''' <summary>Whether the controller prints a line holding text within 10 s.</summary>
     Public Function Printed(text As String) As Boolean
-        Dim deadline As Date = Now.AddSeconds(10)
-        Do Until Now > deadline
-            SyncLock Lines
-                If Lines.Any(Function(l) l.Contains(text)) Then Return True
-            End SyncLock
-            Threading.Thread.Sleep(50)
-        Loop
-        Return False
+        Return TestApp.Eventually(Function()
+                                      SyncLock Lines
+                                          Return Lines.Any(Function(l) l.Contains(text))
+                                      End SyncLock
+                                  End Function)
     End Function
 
     Public Sub Dispose() Implements IDisposable.Dispose

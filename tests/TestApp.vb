@@ -92,6 +92,20 @@ Public NotInheritable Class TestApp
         Return CType(Main.Invoke(fn), T)
     End Function
 
+    ''' <summary>Whether a condition holds within 10 s; a check that throws counts as not yet (the program and the
+    ''' stand-ins work on their own threads, and X answers a moment later).</summary>
+    Public Shared Function Eventually(ByVal condition As Func(Of Boolean)) As Boolean
+        Dim deadline As Date = Now.AddSeconds(10)
+        Do
+            Try
+                If condition() Then Return True
+            Catch ex As Exception
+            End Try
+            If Now > deadline Then Return False
+            Thread.Sleep(100)
+        Loop
+    End Function
+
     ''' <summary>Calls a member of the program by name, private ones too (its event handlers).</summary>
     Public Shared Function CallMember(ByVal target As Object, ByVal name As String, ParamArray args() As Object) As Object
         Dim flags As BindingFlags = BindingFlags.Instance Or BindingFlags.Static Or BindingFlags.Public Or BindingFlags.NonPublic

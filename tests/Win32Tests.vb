@@ -25,7 +25,7 @@ Public Class Win32Tests
                             PCCommPortName = "COM5"
                             PCCOmmPortTimeOut = 7000
                         End Sub)
-            Assert.True(Eventually(Function() TestApp.Run(Function() form.Bounds.Width = 900)))
+            Assert.True(TestApp.Eventually(Function() TestApp.Run(Function() form.Bounds.Width = 900)))
             Dim saved = TestApp.Run(Function() form.Bounds)
             TestApp.Run(Sub() SaveINI())
             Dim ini As New LORRIREL.ClassINI
@@ -40,7 +40,7 @@ Public Class Win32Tests
                             PCCommPortName = "COM1"
                             PCCOmmPortTimeOut = 3000
                         End Sub)
-            Assert.True(Eventually(Function() TestApp.Run(Function() form.Bounds.Width = 950)))
+            Assert.True(TestApp.Eventually(Function() TestApp.Run(Function() form.Bounds.Width = 950)))
             TestApp.Run(Sub() LoadINI())
             Assert.Equal(saved.Left, TestApp.Run(Function() form.Left))
             Assert.Equal(saved.Top, TestApp.Run(Function() form.Top))
@@ -59,18 +59,5 @@ Public Class Win32Tests
             If kept Is Nothing Then File.Delete(path) Else File.WriteAllText(path, kept)
         End Try
     End Sub
-
-    ' The view's handlers pump messages while they rebuild the chain, so a check may come between two steps.
-    Private Shared Function Eventually(condition As Func(Of Boolean)) As Boolean
-        Dim deadline As Date = Now.AddSeconds(10)
-        Do
-            Try
-                If condition() Then Return True
-            Catch ex As Exception
-            End Try
-            If Now > deadline Then Return False
-            Threading.Thread.Sleep(100)
-        Loop
-    End Function
 
 End Class
