@@ -130,6 +130,7 @@ Public Class FrmDownload
 
 
         Catch ex As Exception
+            If sp.IsOpen Then sp.Close()
             PortError()
             btnDownload.Enabled = True
             btnClose.Enabled = True

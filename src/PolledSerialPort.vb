@@ -1,6 +1,7 @@
 ' Stand-in for SerialPort.DataReceived, which Mono never raises: a SerialPort that looks at BytesToRead every 20 ms
 ' while it is open and raises DataReceived (same signature, on a pool thread as .NET does) when bytes are waiting.
 ' FrmDownload's port is one of these, since it learns the controller's answer only through that event.
+Imports System.IO
 Imports System.IO.Ports
 Imports System.Reflection
 
@@ -24,6 +25,8 @@ Public Class PolledSerialPort
                 RaiseEvent DataReceived(Me, CType(Activator.CreateInstance(GetType(SerialDataReceivedEventArgs),
                     BindingFlags.NonPublic Or BindingFlags.Instance, Nothing, {SerialData.Chars}, Nothing), SerialDataReceivedEventArgs))
             End If
+        Catch ex As IOException
+            ' The line is gone (its cable pulled out): the program's own Write or Read reports it.
         Catch ex As Exception When Not IsOpen
             ' The port was closed meanwhile.
         Finally

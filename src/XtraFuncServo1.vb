@@ -23,7 +23,7 @@ Public Class XtraFuncServo1
             ' Slider 0 to 20 on servo 1 gives bytes 10 to 30; each next servo adds 30.
             TxDataBuffer(0) = CByte(CByte((ServoNo - 1) * 30) + 10 + CByte(ServoValue))
             ' Every send opens and closes the port and blocks the UI for about 200 ms; any failure
-            ' is swallowed.
+            ' is swallowed, the port closed again.
             sp.Open()
             Thread.Sleep(100)
             sp.Write(TxDataBuffer, 0, 1)
@@ -31,7 +31,7 @@ Public Class XtraFuncServo1
             sp.Close()
 
         Catch ex As Exception
-
+            If sp.IsOpen Then sp.Close()
         End Try
     End Sub
     Private Sub SendDisableServo(ServoNo As Integer)
@@ -46,7 +46,7 @@ Public Class XtraFuncServo1
             sp.Close()
 
         Catch ex As Exception
-
+            If sp.IsOpen Then sp.Close()
         End Try
     End Sub
 

@@ -36,9 +36,14 @@ Public Class RobotLine
                                   End Function)
     End Function
 
+    ''' <summary>Removes the line, as a cable pulled out.</summary>
+    Public Sub StopLine()
+        Process.Start("sh", """" & Script & """ . stop").WaitForExit()
+    End Sub
+
     Public Sub Dispose() Implements IDisposable.Dispose
         If Not Controller.HasExited Then Controller.Kill()
-        Process.Start("sh", """" & Script & """ . stop").WaitForExit()
+        StopLine()
     End Sub
 End Class
 
@@ -51,13 +56,15 @@ Public Class RobotTests
         TestApp.Run(Sub() Application.DoEvents()) ' the program started, its settings read, before a test sets its own
     End Sub
 
-    ' Download from the ribbon: the window's size and answer after pressing Download, or Nothing if no window opened.
-    Private Shared Function Download(Optional message As Action(Of Form) = Nothing) As String()
+    ' Download from the ribbon: the window's size and answer after pressing Download, or Nothing if no window opened;
+    ' meanwhile, if given, is handed the window as Download is pressed.
+    Private Shared Function Download(Optional message As Action(Of Form) = Nothing, Optional meanwhile As Action(Of LORRIREL.FrmDownload) = Nothing) As String()
         Dim shown As String() = Nothing
         TestApp.WhenShown("FrmDownload",
             Sub(f)
                 Dim d = CType(f, LORRIREL.FrmDownload)
                 If message IsNot Nothing Then TestApp.WhenShown("MessageBoxForm", message)
+                If meanwhile IsNot Nothing Then meanwhile(d)
                 TestApp.CallMember(d, "btnDownload_Click", d, EventArgs.Empty)
                 shown = {d.lblProgramSize.Text, d.lblDownloadStatus.Text}
                 d.Close()
@@ -78,8 +85,9 @@ Public Class RobotTests
     End Sub
 
     ' J18: the frame the controller receives (pairs and checksum &HD5 = low byte of 3+4+&H30+0+&H32+1+&H35+5+&H31+0)
-    ' and its answer shown, again on a second download in the same run; the time-out with the controller stopped; the port error with no port; and a card out of
-    ' its range opens no download window.
+    ' and its answer shown, again on a second download in the same run; the time-out with the controller stopped; the
+    ' port error when the line is pulled out during the frame, after which the port is closed, so that with the line
+    ' back the next download succeeds; the port error with no port; and a card out of its range opens no download window.
     <Fact>
     Public Sub DownloadSendsTheFrameAndShowsTheAnswer()
         PCCommPortName = "COM3"
@@ -96,14 +104,24 @@ Public Class RobotTests
         Dim started As Date = Now
         Assert.Equal("Error !", Download()(1))
         Assert.True((Now - started).TotalSeconds >= 1)
+
+        Dim title As String = Nothing
+        Dim answer = Sub(box As Form)
+                         title = box.Text
+                         box.Close()
+                     End Sub
+        Download(answer, Sub(d) Threading.Tasks.Task.Run(Sub()
+                                                            Threading.SpinWait.SpinUntil(Function() d.sp.IsOpen, 10000)
+                                                            Line.StopLine()
+                                                        End Sub))
+        Assert.Equal("Error", title)
         Line.StartController()
+        title = Nothing
+        Assert.Equal({"4 Cards", "Success"}, Download(answer))
+        Assert.Null(title)
 
         PCCommPortName = "COM:None"
-        Dim title As String = Nothing
-        Download(Sub(box)
-                     title = box.Text
-                     box.Close()
-                 End Sub)
+        Download(answer)
         Assert.Equal("Error", title)
         PCCommPortName = "COM3"
 
