@@ -33,7 +33,8 @@ Partial Public Class FormLorriRel_Main
 
         No = 1
         ' Only the first outgoing link of each card is followed. Cards off that path keep their
-        ' old tags.
+        ' old tags. A link leading back to an earlier card ends the walk once as many cards as the
+        ' diagram holds are numbered.
         Do
             Application.DoEvents()
             If SelectNode.OutgoingLinks.Count = 0 Then
@@ -44,7 +45,7 @@ Partial Public Class FormLorriRel_Main
                 No += 1
                 SelectNode = SelectNode.OutgoingLinks(0).Destination
             End If
-        Loop
+        Loop While No <= Diagram.Nodes.Count
         ' This counts every node in the diagram, including cards not reached along the links
         ' above.
         TotalCards = Diagram.Nodes.Count

@@ -16,7 +16,7 @@ Public Class XtraFuncBack
 
     Private Sub btnOK_Click(sender As Object, e As EventArgs) Handles btnOK.Click
         My.Forms.FormLorriRel_Main.RtnButton = 1
-        ' Stored times ten: an item "1.5" becomes 15.
+        ' Stored times ten: item "0.3" becomes 3, its own index, which Load selects again.
         My.Forms.FormLorriRel_Main.RobotDelaySecond = CInt(Val(Me.cbSecond.SelectedItem.ToString) * 10)
         Me.Close()
     End Sub

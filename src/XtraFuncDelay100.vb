@@ -13,7 +13,7 @@ Public Class XtraFuncDelay100
 
     Private Sub btnOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOK.Click
         FormLorriRel_Main.RtnButton = 1
-        ' Stores the listed number times ten, so an item reading 3 gives 30.
+        ' Stores the listed number times ten, so item "0.3" gives 3, which Load selects again as index 2.
         FormLorriRel_Main.DelaySecond100 = Val(cbSecond.SelectedItem.ToString) * 10
         Me.Close()
     End Sub

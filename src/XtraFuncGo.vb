@@ -12,7 +12,7 @@ Public Class XtraFuncGo
 
     Private Sub btnOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOK.Click
         FormLorriRel_Main.RtnButton = 1
-        ' Stores the listed number times ten, so an item reading 2 gives 20.
+        ' Stores the listed number times ten, so item "0.2" gives 2, its own index, which Load selects again.
         FormLorriRel_Main.RobotDelaySecond = Val(cbSecond.SelectedItem.ToString) * 10
 
         Me.Close()

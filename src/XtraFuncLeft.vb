@@ -17,7 +17,7 @@ Public Class XtraFuncLeft
 
     Private Sub btnOK_Click(sender As System.Object, e As System.EventArgs) Handles btnOK.Click
         FormLorriRel_Main.RtnButton = 1
-        ' Stores ten times the item's number, so an item reading 3 gives 30.
+        ' Stores ten times the item's number, so item "0.3" gives 3, its own index.
         FormLorriRel_Main.RobotDelaySecond = Val(cbSecond.SelectedItem.ToString()) * 10
         Me.Close()
     End Sub

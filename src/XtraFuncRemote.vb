@@ -185,12 +185,13 @@ Public Class XtraFuncRemote
 
 
     ''' <summary>
-    ''' A, B and C are exclusive; checking one here clears the others.
+    ''' A, B and C are exclusive; checking one here clears the others (unchecking clears nothing, so
+    ''' that the box cleared here does not clear the one being checked).
     ''' </summary>
     Private Sub CheckBoxA_CheckStateChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles CheckBoxA.CheckedChanged
 
-        If CheckBoxB.Checked = True Then CheckBoxB.Checked = False
-        If CheckBoxC.Checked = True Then CheckBoxC.Checked = False
+        If CheckBoxA.Checked And CheckBoxB.Checked = True Then CheckBoxB.Checked = False
+        If CheckBoxA.Checked And CheckBoxC.Checked = True Then CheckBoxC.Checked = False
 
         If IRkey() >= 0 Then
             cbValue.SelectedIndex = IRkey()
@@ -200,8 +201,8 @@ Public Class XtraFuncRemote
 
     Private Sub CheckBoxB_CheckStateChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles CheckBoxB.CheckedChanged
 
-        If CheckBoxA.Checked = True Then CheckBoxA.Checked = False
-        If CheckBoxC.Checked = True Then CheckBoxC.Checked = False
+        If CheckBoxB.Checked And CheckBoxA.Checked = True Then CheckBoxA.Checked = False
+        If CheckBoxB.Checked And CheckBoxC.Checked = True Then CheckBoxC.Checked = False
 
         If IRkey() >= 0 Then
             cbValue.SelectedIndex = IRkey()

@@ -18,7 +18,7 @@ Public Class XtraFuncRight
 
     Private Sub btnOK_Click(sender As Object, e As EventArgs) Handles btnOK.Click
         FormLorriRel_Main.RtnButton = 1
-        ' Val takes the leading number of the item text, so an item "1.5" stores 15.
+        ' Val takes the leading number of the item text, so item "0.5" stores 5, its own index.
         FormLorriRel_Main.RobotDelaySecond = CInt(Val(cbSecond.SelectedItem.ToString) * 10)
         Me.Close()
     End Sub

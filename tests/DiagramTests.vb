@@ -341,7 +341,8 @@ Public Class DiagramTests
     End Sub
 
     ' The numbering rule: a moved card (NodeModified) has all cards numbered again along the links, whatever their
-    ' tags were, and laid back in place. (Closing the gaps a delete leaves, RenumberCardFromBegin, is J7's.)
+    ' tags were, and laid back in place. (Closing the gaps a delete leaves, RenumberCardFromBegin, is J7's.) With a link
+    ' leading back (END to ON=1, as a file may hold), the numbering ends once each card has its number.
     <Fact>
     Public Sub MovedCardIsNumberedAlongTheLinks()
         Lay("ON=1", "OFF=1")
@@ -351,6 +352,15 @@ Public Class DiagramTests
                         TestApp.CallMember(M, "diag_NodeModified", M.Diagram, New NodeEventArgs(Card("1"), MouseButtons.Left))
                     End Sub)
         Assert.Equal("START|ON=1|OFF=1|END", Chain())
+
+        Dim cards = TestApp.Run(Function() {Card("1"), Card("2"), Card("3"), Card("4")})
+        Dim moved As IAsyncResult = M.BeginInvoke(New Action(
+            Sub()
+                TestApp.CallMember(M, "CreateLink", cards(3), cards(1), True, "ControlFlow")
+                TestApp.CallMember(M, "diag_NodeModified", M.Diagram, New NodeEventArgs(cards(0), MouseButtons.Left))
+            End Sub))
+        Assert.True(moved.AsyncWaitHandle.WaitOne(10000))
+        Assert.Equal({"1", "2", "3", "4"}, TestApp.Run(Function() cards.Select(Function(c) CStr(c.Tag)).ToArray()))
     End Sub
 
 End Class

@@ -41,6 +41,37 @@ Public Class DialogTests
         End Try
     End Sub
 
+    ' J4's REMOTE dialog: its boxes A, B and C exclude each other; with Up and A checked, a click on B leaves B alone
+    ' checked, and OK keeps B's code for Up, 5.
+    <Fact>
+    Public Sub RemoteBoxClickedClearsTheOtherAndKeepsItsCode()
+        Dim main = TestApp.Main
+        Dim kept = main.InnerValue
+        Dim boxes As Boolean() = Nothing
+        TestApp.WhenShown("XtraFuncRemote",
+            Sub(f)
+                Dim d = CType(f, LORRIREL.XtraFuncRemote)
+                Try
+                    d.CheckBoxA.Checked = True
+                    d.CheckBoxB.Checked = True
+                    boxes = {d.CheckBoxA.Checked, d.CheckBoxB.Checked}
+                    TestApp.CallMember(d, "btnOK_Click", d, EventArgs.Empty)
+                Finally
+                    If d.Visible Then d.Close()
+                End Try
+            End Sub)
+        Try
+            TestApp.Run(Sub()
+                            main.InnerValue = 1
+                            LORRIREL.My.MyProject.Forms.XtraFuncRemote.ShowDialog()
+                        End Sub)
+            Assert.Equal({False, True}, boxes)
+            Assert.Equal(5, main.InnerValue)
+        Finally
+            main.InnerValue = kept
+        End Try
+    End Sub
+
     ' A dialog's choices: its list's items, or where it has none its radio buttons in name order; each with its
     ' text and whether it is the one selected.
     Private Shared Function Choices(d As Form) As List(Of (Text As String, Chosen As Boolean))
