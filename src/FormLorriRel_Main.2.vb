@@ -53,6 +53,9 @@ Partial Public Class FormLorriRel_Main
             ' The card count is stored low byte first at offset 25 with the high byte at 26, so
             ' bytes 0x0A 0x00 give 10 cards.
             nCards = bTS_Program(26) * 256 + bTS_Program(25)
+            ' A file that can't be read, or holds fewer cards than it announces, is refused with a
+            ' message and leaves a new program.
+            If UBound(bTS_Program) < nCards * 4 + 31 Then MsgBox(SelectStr(IsLang, 14) & vbNewLine & fname, MsgBoxStyle.Critical, SelectStr(IsLang, 21)) : NewLorriRelProgram() : Exit Sub
             ' FormWaitCloseOK stays False while the cards are built and is set True once the
             ' diagram and status are updated.
             FormWaitCloseOK = False
@@ -94,6 +97,8 @@ Partial Public Class FormLorriRel_Main
         On Error Resume Next
         If Trim(Fname) = String.Empty Then Exit Sub
         view.LoadFromFile(Fname)
+        ' A file that can't be read is refused with a message and leaves a new program.
+        If Err.Number <> 0 Then MsgBox(SelectStr(IsLang, 14) & vbNewLine & Fname, MsgBoxStyle.Critical, SelectStr(IsLang, 21)) : NewLorriRelProgram() : Exit Sub
         ' Text is only rebuilt when the file holds at least two cards.
         If Diagram.Nodes.Count >= 2 Then
             ConvertCardText(IsLang)
@@ -139,6 +144,8 @@ Partial Public Class FormLorriRel_Main
         If Trim(Fname) = String.Empty Then Exit Sub
 
         view.SaveToFile(Fname, True)
+        ' A failed save is told, and the program stays unsaved.
+        If Err.Number <> 0 Then MsgBox(SelectStr(IsLang, 14) & vbNewLine & Fname, MsgBoxStyle.Critical, SelectStr(IsLang, 21)) : Exit Sub
         DisplayCfile()
         DiagramModified = False
     End Sub
@@ -200,10 +207,8 @@ Partial Public Class FormLorriRel_Main
                     If sfd.ShowDialog = Windows.Forms.DialogResult.Cancel Then Exit Sub
                     cFile = sfd.FileName
                     SaveLorriRelProgram(cFile)
-                    DiagramModified = False
                 Else
                     SaveLorriRelProgram(cFile)
-                    DiagramModified = False
                 End If
             Case AppAction.FileSaveAs
                 'Save As 대화상자 생성
@@ -214,7 +219,6 @@ Partial Public Class FormLorriRel_Main
                 If sfd.ShowDialog = Windows.Forms.DialogResult.Cancel Then Exit Sub
                 cFile = sfd.FileName
                 SaveLorriRelProgram(cFile)
-                DiagramModified = False
             Case AppAction.FilePrint
                 font_K = New Font("굴림", 10, FontStyle.Bold)
                 font_E = New Font("Arial", 10, FontStyle.Bold)

@@ -117,12 +117,14 @@ Partial Public Class FormLorriRel_Main
         If Me.WindowState = FormWindowState.Minimized Then Me.WindowState = FormWindowState.Normal
 
         Dim str As String
-        ' Only a single argument that names an existing file is loaded. Any other argument count
-        ' starts a new program.
+        ' Only a single argument that names an existing file is loaded. Anything else starts a new
+        ' program.
         If My.Application.CommandLineArgs.Count = 1 Then
             str = My.Application.CommandLineArgs.Item(0)
             If File.Exists(str) = True Then
                 LoadLorriRelProgram(str)
+            Else
+                NewLorriRelProgram()
             End If
         Else
             NewLorriRelProgram()

@@ -306,6 +306,26 @@ Public Class DiagramTests
             Assert.EndsWith("prog.tcard", M.Text)
             Assert.False(M.DiagramModified)
             Assert.Equal(1L, HistoryStep)
+
+            ' A save that fails (its folder gone) says so and leaves the program unsaved; a damaged file opened says
+            ' so and leaves a new program.
+            Lay("OFF=1")
+            Directory.Delete(dir, True)
+            Reply(DialogResult.OK)
+            Click("iSave_ItemClick")
+            Assert.Equal(Say(21), Boxed)
+            Assert.True(M.DiagramModified)
+            Directory.CreateDirectory(dir)
+            Click("iSave_ItemClick")
+            Assert.False(M.DiagramModified)
+            Dim damaged As String = Path.Combine(dir, "damaged.tcard")
+            File.WriteAllText(damaged, "<diagram")
+            FileDialogAnswer(damaged)
+            Reply(DialogResult.OK)
+            Click("iOpen_ItemClick")
+            Assert.Equal(Say(21), Boxed)
+            Assert.Equal("START|END", Chain())
+            Assert.EndsWith("noname.tcard", M.Text)
         Finally
             Directory.Delete(dir, True)
         End Try

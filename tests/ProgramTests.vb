@@ -50,6 +50,18 @@ Public Class ProgramTests
                             TestApp.CallMember(Form, "iConvert_ItemClick", Nothing, Nothing)
                         End Sub)
             Assert.Equal("START|ON=1|DELAY=5|END", Texts())
+
+            ' A file cut short (four cards announced, two there) says so and leaves a new program.
+            File.WriteAllBytes(tsa, bytes.Take(40).ToArray())
+            Dim title As String = Nothing
+            TestApp.WhenShown("MessageBoxForm", Sub(box)
+                                                    title = box.Text
+                                                    box.Close()
+                                                End Sub)
+            TestApp.Run(Sub() TestApp.CallMember(Form, "LoadTSAFile", tsa))
+            Assert.Equal("Error", title)
+            Assert.Equal("START|END", Texts())
+            Assert.EndsWith("noname.tcard", Form.Text)
         Finally
             File.Delete(tsa)
             TestApp.NewProgram()
