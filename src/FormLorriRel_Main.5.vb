@@ -169,7 +169,7 @@ Partial Public Class FormLorriRel_Main
                 ' The chain becomes parent -> card -> closing card -> child. Only the first link
                 ' keeps the original connector kind.
                 CreateLink(parentNode, sNode, True, ConnectorType)
-                CreateLink(sNode, endNode, True, ConnectorType)
+                CreateLink(sNode, endNode, True, "ControlFlow")
                 CreateLink(endNode, childNode, True, "ControlFlow")
             Else
                 CreateLink(parentNode, sNode, True, ConnectorType)

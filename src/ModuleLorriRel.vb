@@ -481,7 +481,7 @@ Module ModuleLorriRel
 
   ''' <summary>
   ''' Checks the name against the system port list, ignoring case. It then opens and closes
-  ''' PCCommPortName with 100 ms pauses. Any exception gives False.
+  ''' that port with 100 ms pauses. Any exception gives False.
   ''' </summary>
   Public Function UseCommPort(ByVal CommPortStr As String) As Boolean
     Dim Yes As Boolean = False
@@ -500,7 +500,7 @@ Module ModuleLorriRel
         Next
       End If
       If UseCommPort Then
-        Using sp As System.IO.Ports.SerialPort = My.Computer.Ports.OpenSerialPort(PCCommPortName)
+        Using sp As System.IO.Ports.SerialPort = My.Computer.Ports.OpenSerialPort(CommPortStr)
           If Not sp.IsOpen Then sp.Open()
           System.Threading.Thread.Sleep(100)
           If sp.IsOpen Then sp.Close()

@@ -97,7 +97,9 @@ NetErr:
 
     Private Sub UpdateAnalysis()
 
-        On Error Resume Next
+        ' Any failure ends the update with a message; a section's mark is written only once all its
+        ' files have arrived, so a failed section is tried again at the next start.
+        On Error GoTo UpdateErr
 
         Dim Buf As String
 
@@ -116,6 +118,7 @@ NetErr:
         Dim UpdateVal As String
         Dim UpdateTxt As String
         Dim strUrl As String
+        Dim NewVersion As System.Version = Nothing
 
         ini.SetFile(LocalPath)
         Section = "Program"
@@ -127,7 +130,7 @@ NetErr:
         End If
 
         Value = Trim(ini.GetString(Section, "Version", ""))
-        If Value > My.Application.Info.Version.ToString Then
+        If System.Version.TryParse(Value, NewVersion) AndAlso NewVersion > My.Application.Info.Version Then
 
             Buf = IIf(LanguageIsKorean(), "AlleRio-Card의 새 버젼이 있습니다.", "There is a new version of AlleRio-Card.") + vbNewLine + vbNewLine
             Buf = Buf + IIf(LanguageIsKorean(), " * 현재 버젼 : v", " * Current version : v") + My.Application.Info.Version.ToString + vbNewLine
@@ -159,7 +162,7 @@ NetErr:
                         Dim Readbyte As Integer
                         lblMsg.Text = IIf(LanguageIsKorean(), "다운로드 중...", "Downloading...")
 
-                        pb.Maximum = CInt(Response.ContentLength)
+                        pb.Maximum = Math.Max(0, CInt(Response.ContentLength))
                         pb.Style = ProgressBarStyle.Continuous
                         pb.Value = 0
 
@@ -174,7 +177,7 @@ NetErr:
                             End If
 
                             WebOutput.Write(Buffer, 0, Readbyte)
-                            Readsize = Readsize + 1024
+                            Readsize = Readsize + Readbyte
 
                             If Readsize < pb.Maximum Then
                                 pb.Value = Readsize
@@ -245,15 +248,6 @@ NetErr:
 
                     If UpdateCheck = True Then
 
-                        If Dir(UpdateTxt) <> "" Then
-                            File.Delete(UpdateTxt)
-                        End If
-
-                        Dim FileWriter1 As New StreamWriter(UpdateTxt)
-                        FileWriter1.Write(UpdateVal)
-                        FileWriter1.Close()
-                        FileWriter1.Dispose()
-
                         For Fcopy = 1 To 1000
 
                             Value = Trim((ini.GetString(Section, "File" & Trim(Fcopy.ToString), "")))
@@ -273,10 +267,10 @@ NetErr:
                             Dim WebInput As System.IO.Stream = Response.GetResponseStream()
                             Dim Readbyte As Integer
 
-                            If WebInput.Length > 0 Then
+                            If Response.ContentLength <> 0 Then
                                 lblMsg.Text = Value + IIf(LanguageIsKorean(), " 다운로드 중...", " downloading...")
 
-                                pb.Maximum = CInt(Response.ContentLength)
+                                pb.Maximum = Math.Max(0, CInt(Response.ContentLength))
                                 pb.Style = ProgressBarStyle.Continuous
                                 pb.Value = 0
 
@@ -291,7 +285,7 @@ NetErr:
                                     End If
 
                                     WebOutput.Write(Buffer, 0, Readbyte)
-                                    Readsize = Readsize + 1024
+                                    Readsize = Readsize + Readbyte
 
                                     If Readsize < pb.Maximum Then
                                         pb.Value = Readsize
@@ -310,11 +304,23 @@ NetErr:
 
                         Next Fcopy
 
+                        If Dir(UpdateTxt) <> "" Then
+                            File.Delete(UpdateTxt)
+                        End If
+
+                        Dim FileWriter1 As New StreamWriter(UpdateTxt)
+                        FileWriter1.Write(UpdateVal)
+                        FileWriter1.Close()
+                        FileWriter1.Dispose()
+
                     End If
                 End If
             End If
         Next i
 
+        Exit Sub
+UpdateErr:
+        MsgBox(IIf(LanguageIsKorean(), "업데이트 중 오류가 발생했습니다.", "An error occurred during the update.") + vbNewLine + Err.Description, MsgBoxStyle.Critical, IIf(LanguageIsKorean(), "업데이트 오류", "Update error"))
     End Sub
 
     Private Function IsInsideFolder(baseDir As String, target As String) As Boolean

@@ -120,8 +120,9 @@ Public Class RobotTests
         Assert.Equal({"4 Cards", "Success"}, Download(answer))
         Assert.Null(title)
 
+        ' The answer handed to the download above, which met no message, takes the port error with no port.
         PCCommPortName = "COM:None"
-        Download(answer)
+        Download()
         Assert.Equal("Error", title)
         PCCommPortName = "COM3"
 

@@ -9,19 +9,22 @@ Public Class UpdateRun
     Implements IDisposable
 
     Public ReadOnly Home As String = Application.StartupPath
-    Private ReadOnly Served As String = Path.Combine(Path.GetTempPath(), "lorrirel-served-" & Guid.NewGuid().ToString("N"))
+    Public ReadOnly Served As String = Path.Combine(Path.GetTempPath(), "lorrirel-served-" & Guid.NewGuid().ToString("N"))
     Private ReadOnly Server As Process
     Private ReadOnly OldProxy As IWebProxy = WebRequest.DefaultWebProxy
+    Public Told As String
 
     Public Sub New()
-        ' Served: a list whose version is not newer (no offer), three sections, and their files.
+        TestApp.Run(Sub() Application.DoEvents()) ' the program started, its own start's check done, before the proxy is set
+        ' Served: a list whose version is not newer (no offer), five sections, and their files but Broken's gone.txt.
         Directory.CreateDirectory(Path.Combine(Served, "f"))
         File.WriteAllText(Path.Combine(Served, "lorrirel-update.txt"),
             "[Program]" & vbCrLf & "Name=ALLERIO-CARD" & vbCrLf & "Version=1.0.0.0" & vbCrLf &
-            "[Section]" & vbCrLf & "Section1=New" & vbCrLf & "Section2=Same" & vbCrLf & "Section3=Out" & vbCrLf & "Section4=Away" & vbCrLf &
+            "[Section]" & vbCrLf & "Section1=New" & vbCrLf & "Section2=Same" & vbCrLf & "Section3=Out" & vbCrLf & "Section4=Away" & vbCrLf & "Section5=Broken" & vbCrLf &
             Sect("New", "upd-new", "new.txt") & Sect("Same", "upd-same", "same.txt") &
-            Sect("Out", "upd-out", "..\..\upd-escape.txt") & Sect("Away", "..\upd-away", "away.txt"))
-        For Each name In {"new.txt", "same.txt", "away.txt"}
+            Sect("Out", "upd-out", "..\..\upd-escape.txt") & Sect("Away", "..\upd-away", "away.txt") &
+            Sect("Broken", "upd-broken", "broken.txt") & "File2=gone.txt" & vbCrLf)
+        For Each name In {"new.txt", "same.txt", "away.txt", "broken.txt"}
             File.WriteAllText(Path.Combine(Served, "f", name), "served " & name)
         Next
         File.WriteAllText(Path.Combine(Served, "upd-escape.txt"), "served escape")
@@ -30,6 +33,8 @@ Public Class UpdateRun
         Local("upd-same", "2024-06-01")
         Local("upd-out", "2024-01-01")
         Local("..\upd-away", "2024-01-01")
+        Local("upd-broken", "2024-01-01")
+        File.WriteAllText(InHome("upd-broken/gone.txt"), "kept gone.txt")
 
         Dim probe As New TcpListener(IPAddress.Loopback, 0)
         probe.Start()
@@ -49,7 +54,17 @@ Public Class UpdateRun
             End Try
         Loop
         WebRequest.DefaultWebProxy = New WebProxy("127.0.0.1", port)
+        Check()
+    End Sub
 
+    ''' <summary>The update check as the splash makes it; Told holds the title of the message it shows, if any,
+    ''' which is answered No.</summary>
+    Public Sub Check()
+        Told = Nothing
+        TestApp.WhenShown("MessageBoxForm", Sub(box)
+                                                Told = box.Text
+                                                box.DialogResult = DialogResult.No
+                                            End Sub)
         TestApp.Run(Sub()
                         Using s As New LORRIREL.StartScreen
                             TestApp.CallMember(s, "ProcessUpdate")
@@ -76,7 +91,7 @@ Public Class UpdateRun
         If Not Server.HasExited Then Server.Kill()
         WebRequest.DefaultWebProxy = OldProxy
         File.Delete(InHome("../upd-escape.txt"))
-        For Each d In {"upd-new", "upd-same", "upd-out", "../upd-away"}
+        For Each d In {"upd-new", "upd-same", "upd-out", "../upd-away", "upd-broken"}
             Directory.Delete(InHome(d), True)
         Next
         Directory.Delete(Served, True)
@@ -109,6 +124,23 @@ Public Class UpdateTests
         Assert.False(File.Exists(U.InHome("../upd-escape.txt")))
         Assert.False(File.Exists(U.InHome("../upd-away/away.txt")))
         Assert.Equal("2024-01-01", File.ReadAllText(U.InHome("../upd-away/update.txt")))
+    End Sub
+
+    ' A file that can't be had (gone.txt, not served) ends the update with a message; the copy here is kept and the
+    ' section keeps its old mark, so that the next start tries it again.
+    <Fact>
+    Public Sub FailedDownloadIsToldAndTheSectionTriedAgain()
+        Assert.Equal("Update error", U.Told)
+        Assert.Equal("kept gone.txt", File.ReadAllText(U.InHome("upd-broken/gone.txt")))
+        Assert.Equal("2024-01-01", File.ReadAllText(U.InHome("upd-broken/update.txt")))
+    End Sub
+
+    ' A version newer by number (10.0.0.0 against 2.0.0.0, though smaller as text) is offered.
+    <Fact>
+    Public Sub NewerVersionIsOfferedByNumber()
+        File.WriteAllText(Path.Combine(U.Served, "lorrirel-update.txt"), "[Program]" & vbCrLf & "Name=ALLERIO-CARD" & vbCrLf & "Version=10.0.0.0" & vbCrLf)
+        U.Check()
+        Assert.Equal("Verify downloading", U.Told)
     End Sub
 
 End Class
