@@ -195,98 +195,98 @@ Partial Public Class FormLorriRel_Main
         ' Captions sit 200 above the command number in the SelectStr table, so command 5 shows
         ' string 205. A command not listed here leaves the caption empty.
         Select Case CardCommand
-            Case 1
+            Case CommandCard._Start
                 Node.Text = SelectStr(Lang, CardCommand + 200)
                 If CardNum = 1 Then
                     ' Only a command 1 card created as card 1 is marked as the workflow start.
                     Node.LayoutTraits.Item(WorkflowItemId) = "START"
                 End If
-            Case 13
+            Case CommandCard._End
                 Node.Text = SelectStr(Lang, CardCommand + 200)
                 Node.LayoutTraits.Item(WorkflowItemId) = "Activity"
-            Case 2
+            Case CommandCard._On
                 Node.Text = SelectStr(Lang, CardCommand + 200)
-            Case 3
+            Case CommandCard._Off
                 Node.Text = SelectStr(Lang, CardCommand + 200)
-            Case 4
+            Case CommandCard._In
                 Node.Text = SelectStr(Lang, CardCommand + 200)
-            Case 35
+            Case CommandCard._SW
                 Node.Text = SelectStr(Lang, CardCommand + 200)
-            Case 36
+            Case CommandCard._IR
                 Node.Text = SelectStr(Lang, CardCommand + 200)
-            Case 5
+            Case CommandCard._Delay
                 Node.Text = SelectStr(Lang, CardCommand + 200)
-            Case 34
+            Case CommandCard._Delay100
                 Node.Text = SelectStr(Lang, CardCommand + 200)
-            Case 11
+            Case CommandCard._For
                 Node.Text = SelectStr(Lang, CardCommand + 200)
-            Case 29
+            Case CommandCard._Set
                 Node.Text = SelectStr(Lang, CardCommand + 200)
-            Case 21
+            Case CommandCard._ID
                 Node.Text = SelectStr(Lang, CardCommand + 200)
-            Case 39
+            Case CommandCard._Speed
                 Node.Text = SelectStr(Lang, CardCommand + 200)
-            Case 37
+            Case CommandCard._SPEED0
                 Node.Text = SelectStr(Lang, CardCommand + 200)
-            Case 38
+            Case CommandCard._SPEED1
                 Node.Text = SelectStr(Lang, CardCommand + 200)
-            Case 31
+            Case CommandCard._Step1
                 Node.Text = SelectStr(Lang, CardCommand + 200)
-            Case 32
+            Case CommandCard._Step2
                 Node.Text = SelectStr(Lang, CardCommand + 200)
-            Case 33
+            Case CommandCard._Step3
                 Node.Text = SelectStr(Lang, CardCommand + 200)
-            Case 6
+            Case CommandCard._Servo1
                 Node.Text = SelectStr(Lang, CardCommand + 200)
-            Case 7
+            Case CommandCard._Servo2
                 Node.Text = SelectStr(Lang, CardCommand + 200)
-            Case 8
+            Case CommandCard._Servo3
                 Node.Text = SelectStr(Lang, CardCommand + 200)
-            Case 23
+            Case CommandCard._Go
                 Node.Text = SelectStr(Lang, CardCommand + 200)
-            Case 24
+            Case CommandCard._Back
                 Node.Text = SelectStr(Lang, CardCommand + 200)
-            Case 17
+            Case CommandCard._EndIf
                 Node.Text = SelectStr(Lang, CardCommand + 200)
-            Case 27
+            Case CommandCard._Stop
                 Node.Text = SelectStr(Lang, CardCommand + 200)
-            Case 19
+            Case CommandCard._Rx
                 Node.Text = SelectStr(Lang, CardCommand + 200)
-            Case 22
+            Case CommandCard._EndRemocon
                 Node.Text = SelectStr(Lang, CardCommand + 200)
-            Case 25
+            Case CommandCard._Left
                 Node.Text = SelectStr(Lang, CardCommand + 200)
-            Case 26
+            Case CommandCard._Right
                 Node.Text = SelectStr(Lang, CardCommand + 200)
-            Case 28
+            Case CommandCard._AD
                 Node.Text = SelectStr(Lang, CardCommand + 200)
-            Case 41
+            Case CommandCard._Sound
                 Node.Text = SelectStr(Lang, CardCommand + 200)
-            Case 14
+            Case CommandCard._DC_CW
                 Node.Text = SelectStr(Lang, CardCommand + 200)
-            Case 15
+            Case CommandCard._DC_CCW
                 Node.Text = SelectStr(Lang, CardCommand + 200)
-            Case 30
+            Case CommandCard._DC_STOP
                 Node.Text = SelectStr(Lang, CardCommand + 200)
-            Case 9
+            Case CommandCard._Label
                 Node.Text = SelectStr(Lang, CardCommand + 200)
-            Case 10
+            Case CommandCard._Goto
                 Node.Text = SelectStr(Lang, CardCommand + 200)
-            Case 20
+            Case CommandCard._Remocon
                 Node.Text = SelectStr(Lang, CardCommand + 200)
-            Case 16
+            Case CommandCard._If
                 Node.Text = SelectStr(Lang, CardCommand + 200)
-            Case 18
+            Case CommandCard._Else
                 Node.Text = SelectStr(Lang, CardCommand + 200)
-            Case 12
+            Case CommandCard._Next
                 Node.Text = SelectStr(Lang, CardCommand + 200)
-            Case 42
+            Case CommandCard._Rnd
                 Node.Text = SelectStr(Lang, CardCommand + 200)
-            Case 43
+            Case CommandCard._Over
                 Node.Text = SelectStr(Lang, CardCommand + 200)
-            Case 44
+            Case CommandCard._Under
                 Node.Text = SelectStr(Lang, CardCommand + 200)
-            Case 45
+            Case CommandCard._Or
                 Node.Text = SelectStr(Lang, CardCommand + 200)
 
         End Select

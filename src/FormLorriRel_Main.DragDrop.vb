@@ -181,11 +181,11 @@ Partial Public Class FormLorriRel_Main
 
     Private Sub CreateOn(ByVal link As DiagramLink)
 
-        RtnButton = 0
+        RtnButton = RtnButtonCancel
         XtraFuncOn.ShowDialog()
         ' RtnButton is cleared before ShowDialog. A dialog closed without accepting therefore
         ' inserts nothing, instead of reusing an earlier card's acceptance.
-        If RtnButton = 1 Then
+        If RtnButton = RtnButtonOK Then
             ' Card text is the localized label followed by the number from the dialog, e.g. the
             ' label of string 202 followed by "3" for port 3.
             InsertCard(SelectStr(IsLang(), 202) + Trim(SelectOutPort.ToString), link)
@@ -194,34 +194,34 @@ Partial Public Class FormLorriRel_Main
 
     Private Sub CreateOff(ByVal link As DiagramLink)
 
-        RtnButton = 0
+        RtnButton = RtnButtonCancel
         XtraFuncOff.ShowDialog()
-        If RtnButton = 1 Then
+        If RtnButton = RtnButtonOK Then
             InsertCard(SelectStr(IsLang(), 203) + Trim(SelectOutPort.ToString), link)
         End If
     End Sub
 
 
     Private Sub CreateIn(ByVal link As DiagramLink)
-        RtnButton = 0
+        RtnButton = RtnButtonCancel
         XtraFuncIn.ShowDialog()
-        If RtnButton = 1 Then
+        If RtnButton = RtnButtonOK Then
             InsertCard(SelectStr(IsLang(), 204) + Trim(SelectInPort.ToString), link)
         End If
     End Sub
 
     Private Sub CreateSwitch(ByVal link As DiagramLink)
-        RtnButton = 0
+        RtnButton = RtnButtonCancel
         XtraFuncSwitch.ShowDialog()
-        If RtnButton = 1 Then
+        If RtnButton = RtnButtonOK Then
             InsertCard(SelectStr(IsLang(), 235) + Trim(SelectInPort.ToString), link)
         End If
     End Sub
 
     Private Sub CreateIR(ByVal link As DiagramLink)
-        RtnButton = 0
+        RtnButton = RtnButtonCancel
         XtraFuncIR.ShowDialog()
-        If RtnButton = 1 Then
+        If RtnButton = RtnButtonOK Then
             InsertCard(SelectStr(IsLang(), 236) + Trim(SelectInPort.ToString), link)
         End If
     End Sub
@@ -229,27 +229,27 @@ Partial Public Class FormLorriRel_Main
 
     Private Sub CreateDelay(ByVal link As DiagramLink)
 
-        RtnButton = 0
+        RtnButton = RtnButtonCancel
         XtraFuncDelay.ShowDialog()
-        If RtnButton = 1 Then
+        If RtnButton = RtnButtonOK Then
             InsertCard(SelectStr(IsLang(), 205) + Trim(DelaySecond.ToString), link)
         End If
     End Sub
 
     Private Sub CreateDelay100(ByVal link As DiagramLink)
 
-        RtnButton = 0
+        RtnButton = RtnButtonCancel
         XtraFuncDelay100.ShowDialog()
-        If RtnButton = 1 Then
+        If RtnButton = RtnButtonOK Then
             InsertCard(SelectStr(IsLang(), 234) + Trim(DelaySecond100.ToString), link)
         End If
     End Sub
 
     Private Sub CreateFor(ByVal link As DiagramLink)
 
-        RtnButton = 0
+        RtnButton = RtnButtonCancel
         XtraFuncFor.ShowDialog()
-        If RtnButton = 1 Then
+        If RtnButton = RtnButtonOK Then
             InsertCard(SelectStr(IsLang(), 211) + Trim(ForCount.ToString), link)
         End If
     End Sub
@@ -257,71 +257,71 @@ Partial Public Class FormLorriRel_Main
 
     Private Sub CreateSet(ByVal link As DiagramLink)
 
-        RtnButton = 0
+        RtnButton = RtnButtonCancel
         XtraFuncSet.ShowDialog()
-        If RtnButton = 1 Then
+        If RtnButton = RtnButtonOK Then
             InsertCard(SelectStr(IsLang(), 229) + Trim(SetValue.ToString), link)
         End If
     End Sub
 
     Private Sub CreateID(ByVal link As DiagramLink)
 
-        RtnButton = 0
+        RtnButton = RtnButtonCancel
         XtraFuncID.ShowDialog()
-        If RtnButton = 1 Then
+        If RtnButton = RtnButtonOK Then
             InsertCard(SelectStr(IsLang(), 221) + Trim(IDnumber.ToString), link)
         End If
     End Sub
 
     Private Sub CreateSpeed(ByVal link As DiagramLink)
 
-        RtnButton = 0
+        RtnButton = RtnButtonCancel
         XtraFuncSpeed.ShowDialog()
-        If RtnButton = 1 Then
+        If RtnButton = RtnButtonOK Then
             InsertCard(SelectStr(IsLang(), 239) + Trim(SpeedValue.ToString), link)
         End If
     End Sub
 
     Private Sub CreateSpeed0(ByVal link As DiagramLink)
 
-        RtnButton = 0
+        RtnButton = RtnButtonCancel
         XtraFuncSpeed0.ShowDialog()
-        If RtnButton = 1 Then
+        If RtnButton = RtnButtonOK Then
             InsertCard(SelectStr(IsLang(), 237) + Trim(SpeedValue.ToString), link)
         End If
     End Sub
 
     Private Sub CreateSpeed1(ByVal link As DiagramLink)
 
-        RtnButton = 0
+        RtnButton = RtnButtonCancel
         XtraFuncSpeed1.ShowDialog()
-        If RtnButton = 1 Then
+        If RtnButton = RtnButtonOK Then
             InsertCard(SelectStr(IsLang(), 238) + Trim(SpeedValue.ToString), link)
         End If
     End Sub
     Private Sub CreateStep1(ByVal link As DiagramLink)
 
-        RtnButton = 0
+        RtnButton = RtnButtonCancel
         XtraFuncStep1.ShowDialog()
-        If RtnButton = 1 Then
+        If RtnButton = RtnButtonOK Then
             InsertCard(SelectStr(IsLang(), 231) + Trim(StepValue.ToString), link)
         End If
     End Sub
 
     Private Sub CreateStep2(ByVal link As DiagramLink)
 
-        RtnButton = 0
+        RtnButton = RtnButtonCancel
         XtraFuncStep2.ShowDialog()
-        If RtnButton = 1 Then
+        If RtnButton = RtnButtonOK Then
             InsertCard(SelectStr(IsLang(), 232) + Trim(StepValue.ToString), link)
         End If
     End Sub
 
     Private Sub CreateStep3(ByVal link As DiagramLink)
 
-        RtnButton = 0
+        RtnButton = RtnButtonCancel
         XtraFuncStep3.ShowDialog()
-        If RtnButton = 1 Then
+        If RtnButton = RtnButtonOK Then
             InsertCard(SelectStr(IsLang(), 233) + Trim(StepValue.ToString), link)
         End If
     End Sub
@@ -329,9 +329,9 @@ Partial Public Class FormLorriRel_Main
 
     Private Sub CreateServo1(ByVal link As DiagramLink)
 
-        RtnButton = 0
+        RtnButton = RtnButtonCancel
         XtraFuncServo1.ShowDialog()
-        If RtnButton = 1 Then
+        If RtnButton = RtnButtonOK Then
             InsertCard(SelectStr(IsLang(), 206) + Trim(Servo1Value.ToString), link)
         End If
     End Sub
@@ -339,18 +339,18 @@ Partial Public Class FormLorriRel_Main
 
     Private Sub CreateServo2(ByVal link As DiagramLink)
 
-        RtnButton = 0
+        RtnButton = RtnButtonCancel
         XtraFuncServo2.ShowDialog()
-        If RtnButton = 1 Then
+        If RtnButton = RtnButtonOK Then
             InsertCard(SelectStr(IsLang(), 207) + Trim(Servo2Value.ToString), link)
         End If
     End Sub
 
     Private Sub CreateServo3(ByVal link As DiagramLink)
 
-        RtnButton = 0
+        RtnButton = RtnButtonCancel
         XtraFuncServo3.ShowDialog()
-        If RtnButton = 1 Then
+        If RtnButton = RtnButtonOK Then
             InsertCard(SelectStr(IsLang(), 208) + Trim(Servo3Value.ToString), link)
         End If
     End Sub
@@ -358,9 +358,9 @@ Partial Public Class FormLorriRel_Main
     Private Sub CreateGo(ByVal link As DiagramLink)
 
 
-        RtnButton = 0
+        RtnButton = RtnButtonCancel
         XtraFuncGo.ShowDialog()
-        If RtnButton = 1 Then
+        If RtnButton = RtnButtonOK Then
             InsertCard(SelectStr(IsLang(), 223) + Trim(RobotDelaySecond.ToString), link)
         End If
     End Sub
@@ -368,9 +368,9 @@ Partial Public Class FormLorriRel_Main
     Private Sub CreateBack(ByVal link As DiagramLink)
 
 
-        RtnButton = 0
+        RtnButton = RtnButtonCancel
         XtraFuncBack.ShowDialog()
-        If RtnButton = 1 Then
+        If RtnButton = RtnButtonOK Then
             InsertCard(SelectStr(IsLang(), 224) + Trim(RobotDelaySecond.ToString), link)
         End If
     End Sub
@@ -411,18 +411,18 @@ Partial Public Class FormLorriRel_Main
 
     Private Sub CreateLeft(ByVal link As DiagramLink)
 
-        RtnButton = 0
+        RtnButton = RtnButtonCancel
         XtraFuncLeft.ShowDialog()
-        If RtnButton = 1 Then
+        If RtnButton = RtnButtonOK Then
             InsertCard(SelectStr(IsLang(), 225) + Trim(RobotDelaySecond.ToString), link)
 
         End If
     End Sub
     Private Sub CreateRight(ByVal link As DiagramLink)
 
-        RtnButton = 0
+        RtnButton = RtnButtonCancel
         XtraFuncRight.ShowDialog()
-        If RtnButton = 1 Then
+        If RtnButton = RtnButtonOK Then
             InsertCard(SelectStr(IsLang(), 226) + Trim(RobotDelaySecond.ToString), link)
 
         End If
@@ -431,53 +431,53 @@ Partial Public Class FormLorriRel_Main
     Private Sub CreateSignal(ByVal link As DiagramLink)
 
 
-        RtnButton = 0
+        RtnButton = RtnButtonCancel
         XtraFuncSignal.ShowDialog()
-        If RtnButton = 1 Then
+        If RtnButton = RtnButtonOK Then
             InsertCard(SelectStr(IsLang(), 228) + Trim(SignalPortNumber.ToString), link)
         End If
     End Sub
 
     Private Sub CreateSound(ByVal link As DiagramLink)
 
-        RtnButton = 0
+        RtnButton = RtnButtonCancel
         XtraFuncSound.ShowDialog()
-        If RtnButton = 1 Then
+        If RtnButton = RtnButtonOK Then
             InsertCard(SelectStr(IsLang(), 241) + Trim(SoundNumber.ToString), link)
         End If
     End Sub
 
     Private Sub CreateCW(ByVal link As DiagramLink)
 
-        RtnButton = 0
+        RtnButton = RtnButtonCancel
         XtraFuncDC_CW.ShowDialog()
-        If RtnButton = 1 Then
+        If RtnButton = RtnButtonOK Then
             InsertCard(SelectStr(IsLang(), 214) + Trim(DCmotorNumber.ToString), link)
         End If
     End Sub
 
     Private Sub CreateCCW(ByVal link As DiagramLink)
 
-        RtnButton = 0
+        RtnButton = RtnButtonCancel
         XtraFuncDC_CCW.ShowDialog()
-        If RtnButton = 1 Then
+        If RtnButton = RtnButtonOK Then
             InsertCard(SelectStr(IsLang(), 215) + Trim(DCmotorNumber.ToString), link)
         End If
     End Sub
 
     Private Sub CreateDCStop(ByVal link As DiagramLink)
 
-        RtnButton = 0
+        RtnButton = RtnButtonCancel
         XtraFuncDC_STOP.ShowDialog()
-        If RtnButton = 1 Then
+        If RtnButton = RtnButtonOK Then
             InsertCard(SelectStr(IsLang(), 230) + Trim(DCmotorNumber.ToString), link)
         End If
     End Sub
 
     Private Sub CreateLabel(ByVal link As DiagramLink)
-        RtnButton = 0
+        RtnButton = RtnButtonCancel
         XtraFuncLabel.ShowDialog()
-        If RtnButton = 1 Then
+        If RtnButton = RtnButtonOK Then
             InsertCard(SelectStr(IsLang(), 209) + Trim(PositionNumber.ToString), link)
         End If
 
@@ -487,9 +487,9 @@ Partial Public Class FormLorriRel_Main
 
     Private Sub CreateGoto(ByVal link As DiagramLink)
 
-        RtnButton = 0
+        RtnButton = RtnButtonCancel
         XtraFuncGoto.ShowDialog()
-        If RtnButton = 1 Then
+        If RtnButton = RtnButtonOK Then
             InsertCard(SelectStr(IsLang(), 210) + Trim(PositionNumber.ToString), link)
         End If
 
@@ -497,9 +497,9 @@ Partial Public Class FormLorriRel_Main
 
     Private Sub CreateRemote(ByVal link As DiagramLink)
 
-        RtnButton = 0
+        RtnButton = RtnButtonCancel
         XtraFuncRemote.ShowDialog()
-        If RtnButton = 1 Then
+        If RtnButton = RtnButtonOK Then
             InsertCard(SelectStr(IsLang(), 220) + Trim(InnerValue.ToString), link)
         End If
 
@@ -507,36 +507,36 @@ Partial Public Class FormLorriRel_Main
 
     Private Sub CreateIf(ByVal link As DiagramLink)
 
-        RtnButton = 0
+        RtnButton = RtnButtonCancel
         XtraFuncIf.ShowDialog()
-        If RtnButton = 1 Then
+        If RtnButton = RtnButtonOK Then
             InsertCard(SelectStr(IsLang(), 216) + Trim(InnerValue.ToString), link)
         End If
     End Sub
 
     Private Sub CreateOver(ByVal link As DiagramLink)
 
-        RtnButton = 0
+        RtnButton = RtnButtonCancel
         XtraFuncIfOver.ShowDialog()
-        If RtnButton = 1 Then
+        If RtnButton = RtnButtonOK Then
             InsertCard(SelectStr(IsLang(), 243) + Trim(InnerValue.ToString), link)
         End If
     End Sub
 
     Private Sub CreateUnder(ByVal link As DiagramLink)
 
-        RtnButton = 0
+        RtnButton = RtnButtonCancel
         XtraFuncIfUnder.ShowDialog()
-        If RtnButton = 1 Then
+        If RtnButton = RtnButtonOK Then
             InsertCard(SelectStr(IsLang(), 244) + Trim(InnerValue.ToString), link)
         End If
     End Sub
 
     Private Sub CreateOr(ByVal link As DiagramLink)
 
-        RtnButton = 0
+        RtnButton = RtnButtonCancel
         XtraFuncIfOr.ShowDialog()
-        If RtnButton = 1 Then
+        If RtnButton = RtnButtonOK Then
             InsertCard(SelectStr(IsLang(), 245) + Trim(InnerValue.ToString), link)
         End If
     End Sub
@@ -544,9 +544,9 @@ Partial Public Class FormLorriRel_Main
 
     Private Sub CreateElse(ByVal link As DiagramLink)
 
-        RtnButton = 0
+        RtnButton = RtnButtonCancel
         XtraFuncElse.ShowDialog()
-        If RtnButton = 1 Then
+        If RtnButton = RtnButtonOK Then
             InsertCard(SelectStr(IsLang(), 218) + Trim(InnerValue.ToString), link)
         End If
 

@@ -40,14 +40,14 @@ Partial Public Class FormLorriRel_Main
             ' field. The field must be loaded before ShowDialog or the dialog opens with a stale
             ' value.
             Case "DELAY"
-                RtnButton = 0
+                RtnButton = RtnButtonCancel
                 OldValue = DelaySecond
                 DelaySecond = WhatValue
                 XtraFuncDelay.ShowDialog()
 
-                ' Only 1 counts as confirmation. Any other value is treated as cancel and restores
-                ' the saved field, so a cancelled edit leaves the form state as it was.
-                If RtnButton = 1 Then
+                ' Only RtnButtonOK counts as confirmation. Any other value is treated as cancel and
+                ' restores the saved field, so a cancelled edit leaves the form state as it was.
+                If RtnButton = RtnButtonOK Then
                     ' The new command string is the localized prefix plus the value, for example
                     ' the prefix followed by "5" when DelaySecond is 5.
                     ModifyCard(e.Node.Tag, SelectStr(IsLang, 205) + Trim(DelaySecond.ToString))
@@ -55,36 +55,36 @@ Partial Public Class FormLorriRel_Main
                     DelaySecond = OldValue
                 End If
             Case "DELAY100"
-                RtnButton = 0
+                RtnButton = RtnButtonCancel
                 OldValue = DelaySecond100
                 DelaySecond100 = WhatValue
                 XtraFuncDelay100.ShowDialog()
 
-                If RtnButton = 1 Then
+                If RtnButton = RtnButtonOK Then
                     ModifyCard(e.Node.Tag, SelectStr(IsLang, 234) + Trim(DelaySecond100.ToString))
                 Else
                     DelaySecond100 = OldValue
                 End If
 
             Case "LABEL"
-                RtnButton = 0
+                RtnButton = RtnButtonCancel
                 OldValue = PositionNumber
                 PositionNumber = WhatValue
                 XtraFuncLabel.ShowDialog()
 
-                If RtnButton = 1 Then
+                If RtnButton = RtnButtonOK Then
                     ModifyCard(e.Node.Tag, SelectStr(IsLang, 209) + Trim(PositionNumber.ToString))
                 Else
                     PositionNumber = OldValue
                 End If
 
             Case "GOTO"
-                RtnButton = 0
+                RtnButton = RtnButtonCancel
                 OldValue = PositionNumber
                 PositionNumber = WhatValue
                 XtraFuncGoto.ShowDialog()
 
-                If RtnButton = 1 Then
+                If RtnButton = RtnButtonOK Then
                     ModifyCard(e.Node.Tag, SelectStr(IsLang, 210) + Trim(PositionNumber.ToString))
                 Else
                     PositionNumber = OldValue
@@ -93,36 +93,36 @@ Partial Public Class FormLorriRel_Main
             ' IF, OVER, UNDER, OR, ELSE and REMOTE all share InnerValue. The save and restore
             ' keeps one card's edit from leaking into another card's state.
             Case "IF"
-                RtnButton = 0
+                RtnButton = RtnButtonCancel
                 OldValue = InnerValue
                 InnerValue = WhatValue
                 XtraFuncIf.ShowDialog()
 
-                If RtnButton = 1 Then
+                If RtnButton = RtnButtonOK Then
                     ModifyCard(e.Node.Tag, SelectStr(IsLang, 216) + Trim(InnerValue.ToString))
                 Else
                     InnerValue = OldValue
                 End If
 
             Case "OVER"
-                RtnButton = 0
+                RtnButton = RtnButtonCancel
                 OldValue = InnerValue
                 InnerValue = WhatValue
                 XtraFuncIfOver.ShowDialog()
 
-                If RtnButton = 1 Then
+                If RtnButton = RtnButtonOK Then
                     ModifyCard(e.Node.Tag, SelectStr(IsLang, 243) + Trim(InnerValue.ToString))
                 Else
                     InnerValue = OldValue
                 End If
 
             Case "UNDER"
-                RtnButton = 0
+                RtnButton = RtnButtonCancel
                 OldValue = InnerValue
                 InnerValue = WhatValue
                 XtraFuncIfUnder.ShowDialog()
 
-                If RtnButton = 1 Then
+                If RtnButton = RtnButtonOK Then
                     ModifyCard(e.Node.Tag, SelectStr(IsLang, 244) + Trim(InnerValue.ToString))
                 Else
                     InnerValue = OldValue
@@ -130,72 +130,72 @@ Partial Public Class FormLorriRel_Main
 
 
             Case "OR"
-                RtnButton = 0
+                RtnButton = RtnButtonCancel
                 OldValue = InnerValue
                 InnerValue = WhatValue
                 XtraFuncIfOr.ShowDialog()
 
-                If RtnButton = 1 Then
+                If RtnButton = RtnButtonOK Then
                     ModifyCard(e.Node.Tag, SelectStr(IsLang, 245) + Trim(InnerValue.ToString))
                 Else
                     InnerValue = OldValue
                 End If
 
             Case "ELSE"
-                RtnButton = 0
+                RtnButton = RtnButtonCancel
                 OldValue = InnerValue
                 InnerValue = WhatValue
                 XtraFuncElse.ShowDialog()
 
-                If RtnButton = 1 Then
+                If RtnButton = RtnButtonOK Then
                     ModifyCard(e.Node.Tag, SelectStr(IsLang, 218) + Trim(InnerValue.ToString))
                 Else
                     InnerValue = OldValue
                 End If
 
             Case "FOR"
-                RtnButton = 0
+                RtnButton = RtnButtonCancel
                 OldValue = ForCount
                 ForCount = WhatValue
                 XtraFuncFor.ShowDialog()
 
-                If RtnButton = 1 Then
+                If RtnButton = RtnButtonOK Then
                     ModifyCard(e.Node.Tag, SelectStr(IsLang, 211) + Trim(ForCount.ToString))
                 Else
                     ForCount = OldValue
                 End If
 
             Case "SET"
-                RtnButton = 0
+                RtnButton = RtnButtonCancel
                 OldValue = SetValue
                 SetValue = WhatValue
                 XtraFuncSet.ShowDialog()
 
-                If RtnButton = 1 Then
+                If RtnButton = RtnButtonOK Then
                     ModifyCard(e.Node.Tag, SelectStr(IsLang, 229) + Trim(SetValue.ToString))
                 Else
                     SetValue = OldValue
                 End If
 
             Case "ON"
-                RtnButton = 0
+                RtnButton = RtnButtonCancel
                 OldValue = SelectOutPort
                 SelectOutPort = WhatValue
                 XtraFuncOn.ShowDialog()
 
-                If RtnButton = 1 Then
+                If RtnButton = RtnButtonOK Then
                     ModifyCard(e.Node.Tag, SelectStr(IsLang, 202) + Trim(SelectOutPort.ToString))
                 Else
                     SelectOutPort = OldValue
                 End If
 
             Case "OFF"
-                RtnButton = 0
+                RtnButton = RtnButtonCancel
                 OldValue = SelectOutPort
                 SelectOutPort = WhatValue
                 XtraFuncOff.ShowDialog()
 
-                If RtnButton = 1 Then
+                If RtnButton = RtnButtonOK Then
                     ModifyCard(e.Node.Tag, SelectStr(IsLang, 203) + Trim(SelectOutPort.ToString))
                 Else
                     SelectOutPort = OldValue
@@ -203,62 +203,62 @@ Partial Public Class FormLorriRel_Main
 
             ' IN, SWITCH and IR share SelectInPort.
             Case "IN"
-                RtnButton = 0
+                RtnButton = RtnButtonCancel
                 OldValue = SelectInPort
                 SelectInPort = WhatValue
                 XtraFuncIn.ShowDialog()
 
-                If RtnButton = 1 Then
+                If RtnButton = RtnButtonOK Then
                     ModifyCard(e.Node.Tag, SelectStr(IsLang, 204) + Trim(SelectInPort.ToString))
                 Else
                     SelectInPort = OldValue
                 End If
 
             Case "SWITCH"
-                RtnButton = 0
+                RtnButton = RtnButtonCancel
                 OldValue = SelectInPort
                 SelectInPort = WhatValue
                 ' SWITCH reuses the IN dialog but writes a different prefix, so the dialog must
                 ' not assume which command it is editing.
                 XtraFuncIn.ShowDialog()
 
-                If RtnButton = 1 Then
+                If RtnButton = RtnButtonOK Then
                     ModifyCard(e.Node.Tag, SelectStr(IsLang, 235) + Trim(SelectInPort.ToString))
                 Else
                     SelectInPort = OldValue
                 End If
 
             Case "IR"
-                RtnButton = 0
+                RtnButton = RtnButtonCancel
                 OldValue = SelectInPort
                 SelectInPort = WhatValue
                 XtraFuncIR.ShowDialog()
 
-                If RtnButton = 1 Then
+                If RtnButton = RtnButtonOK Then
                     ModifyCard(e.Node.Tag, SelectStr(IsLang, 236) + Trim(SelectInPort.ToString))
                 Else
                     SelectInPort = OldValue
                 End If
 
             Case "SIGNAL"
-                RtnButton = 0
+                RtnButton = RtnButtonCancel
                 OldValue = SignalPortNumber
                 SignalPortNumber = WhatValue
                 XtraFuncSignal.ShowDialog()
 
-                If RtnButton = 1 Then
+                If RtnButton = RtnButtonOK Then
                     ModifyCard(e.Node.Tag, SelectStr(IsLang, 228) + Trim(SignalPortNumber.ToString))
                 Else
                     SignalPortNumber = OldValue
                 End If
 
             Case "SOUND"
-                RtnButton = 0
+                RtnButton = RtnButtonCancel
                 OldValue = SoundNumber
                 SoundNumber = WhatValue
                 XtraFuncSound.ShowDialog()
 
-                If RtnButton = 1 Then
+                If RtnButton = RtnButtonOK Then
                     ModifyCard(e.Node.Tag, SelectStr(IsLang, 241) + Trim(SoundNumber.ToString))
                 Else
                     SoundNumber = OldValue
@@ -266,48 +266,48 @@ Partial Public Class FormLorriRel_Main
 
             ' GO, BACK, LEFT and RIGHT share RobotDelaySecond.
             Case "GO"
-                RtnButton = 0
+                RtnButton = RtnButtonCancel
                 OldValue = RobotDelaySecond
                 RobotDelaySecond = WhatValue
                 XtraFuncGo.ShowDialog()
 
-                If RtnButton = 1 Then
+                If RtnButton = RtnButtonOK Then
                     ModifyCard(e.Node.Tag, SelectStr(IsLang, 223) + Trim(RobotDelaySecond.ToString))
                 Else
                     RobotDelaySecond = OldValue
                 End If
 
             Case "BACK"
-                RtnButton = 0
+                RtnButton = RtnButtonCancel
                 OldValue = RobotDelaySecond
                 RobotDelaySecond = WhatValue
                 XtraFuncBack.ShowDialog()
 
-                If RtnButton = 1 Then
+                If RtnButton = RtnButtonOK Then
                     ModifyCard(e.Node.Tag, SelectStr(IsLang, 224) + Trim(RobotDelaySecond.ToString))
                 Else
                     RobotDelaySecond = OldValue
                 End If
 
             Case "LEFT"
-                RtnButton = 0
+                RtnButton = RtnButtonCancel
                 OldValue = RobotDelaySecond
                 RobotDelaySecond = WhatValue
                 XtraFuncLeft.ShowDialog()
 
-                If RtnButton = 1 Then
+                If RtnButton = RtnButtonOK Then
                     ModifyCard(e.Node.Tag, SelectStr(IsLang, 225) + Trim(RobotDelaySecond.ToString))
                 Else
                     RobotDelaySecond = OldValue
                 End If
 
             Case "RIGHT"
-                RtnButton = 0
+                RtnButton = RtnButtonCancel
                 OldValue = RobotDelaySecond
                 RobotDelaySecond = WhatValue
                 XtraFuncRight.ShowDialog()
 
-                If RtnButton = 1 Then
+                If RtnButton = RtnButtonOK Then
                     ModifyCard(e.Node.Tag, SelectStr(IsLang, 226) + Trim(RobotDelaySecond.ToString))
                 Else
                     RobotDelaySecond = OldValue
@@ -315,36 +315,36 @@ Partial Public Class FormLorriRel_Main
 
             ' CW, CCW and DCSTOP share DCmotorNumber.
             Case "CW"
-                RtnButton = 0
+                RtnButton = RtnButtonCancel
                 OldValue = DCmotorNumber
                 DCmotorNumber = WhatValue
                 XtraFuncDC_CW.ShowDialog()
 
-                If RtnButton = 1 Then
+                If RtnButton = RtnButtonOK Then
                     ModifyCard(e.Node.Tag, SelectStr(IsLang, 214) + Trim(DCmotorNumber.ToString))
                 Else
                     DCmotorNumber = OldValue
                 End If
 
             Case "CCW"
-                RtnButton = 0
+                RtnButton = RtnButtonCancel
                 OldValue = DCmotorNumber
                 DCmotorNumber = WhatValue
                 XtraFuncDC_CCW.ShowDialog()
 
-                If RtnButton = 1 Then
+                If RtnButton = RtnButtonOK Then
                     ModifyCard(e.Node.Tag, SelectStr(IsLang, 215) + Trim(DCmotorNumber.ToString))
                 Else
                     DCmotorNumber = OldValue
                 End If
 
             Case "DCSTOP"
-                RtnButton = 0
+                RtnButton = RtnButtonCancel
                 OldValue = DCmotorNumber
                 DCmotorNumber = WhatValue
                 XtraFuncDC_STOP.ShowDialog()
 
-                If RtnButton = 1 Then
+                If RtnButton = RtnButtonOK Then
                     ModifyCard(e.Node.Tag, SelectStr(IsLang, 230) + Trim(DCmotorNumber.ToString))
                 Else
                     DCmotorNumber = OldValue
@@ -352,108 +352,108 @@ Partial Public Class FormLorriRel_Main
 
             ' SPEED, SPEED0 and SPEED1 share SpeedValue, and STEP1 to STEP3 share StepValue.
             Case "SPEED"
-                RtnButton = 0
+                RtnButton = RtnButtonCancel
                 OldValue = SpeedValue
                 SpeedValue = WhatValue
                 XtraFuncSpeed.ShowDialog()
 
-                If RtnButton = 1 Then
+                If RtnButton = RtnButtonOK Then
                     ModifyCard(e.Node.Tag, SelectStr(IsLang, 239) + Trim(SpeedValue.ToString))
                 Else
                     SpeedValue = OldValue
                 End If
 
             Case "SPEED0"
-                RtnButton = 0
+                RtnButton = RtnButtonCancel
                 OldValue = SpeedValue
                 SpeedValue = WhatValue
                 XtraFuncSpeed0.ShowDialog()
 
-                If RtnButton = 1 Then
+                If RtnButton = RtnButtonOK Then
                     ModifyCard(e.Node.Tag, SelectStr(IsLang, 237) + Trim(SpeedValue.ToString))
                 Else
                     SpeedValue = OldValue
                 End If
 
             Case "SPEED1"
-                RtnButton = 0
+                RtnButton = RtnButtonCancel
                 OldValue = SpeedValue
                 SpeedValue = WhatValue
                 XtraFuncSpeed1.ShowDialog()
 
-                If RtnButton = 1 Then
+                If RtnButton = RtnButtonOK Then
                     ModifyCard(e.Node.Tag, SelectStr(IsLang, 238) + Trim(SpeedValue.ToString))
                 Else
                     SpeedValue = OldValue
                 End If
 
             Case "SERVO1"
-                RtnButton = 0
+                RtnButton = RtnButtonCancel
                 OldValue = Servo1Value
                 Servo1Value = WhatValue
                 XtraFuncServo1.ShowDialog()
 
-                If RtnButton = 1 Then
+                If RtnButton = RtnButtonOK Then
                     ModifyCard(e.Node.Tag, SelectStr(IsLang, 206) + Trim(Servo1Value.ToString))
                 Else
                     Servo1Value = OldValue
                 End If
 
             Case "SERVO2"
-                RtnButton = 0
+                RtnButton = RtnButtonCancel
                 OldValue = Servo2Value
                 Servo2Value = WhatValue
                 XtraFuncServo2.ShowDialog()
 
-                If RtnButton = 1 Then
+                If RtnButton = RtnButtonOK Then
                     ModifyCard(e.Node.Tag, SelectStr(IsLang, 207) + Trim(Servo2Value.ToString))
                 Else
                     Servo2Value = OldValue
                 End If
 
             Case "SERVO3"
-                RtnButton = 0
+                RtnButton = RtnButtonCancel
                 OldValue = Servo3Value
                 Servo3Value = WhatValue
                 XtraFuncServo3.ShowDialog()
 
-                If RtnButton = 1 Then
+                If RtnButton = RtnButtonOK Then
                     ModifyCard(e.Node.Tag, SelectStr(IsLang, 208) + Trim(Servo3Value.ToString))
                 Else
                     Servo3Value = OldValue
                 End If
 
             Case "STEP1"
-                RtnButton = 0
+                RtnButton = RtnButtonCancel
                 OldValue = StepValue
                 StepValue = WhatValue
                 XtraFuncStep1.ShowDialog()
 
-                If RtnButton = 1 Then
+                If RtnButton = RtnButtonOK Then
                     ModifyCard(e.Node.Tag, SelectStr(IsLang, 231) + Trim(StepValue.ToString))
                 Else
                     StepValue = OldValue
                 End If
 
             Case "STEP2"
-                RtnButton = 0
+                RtnButton = RtnButtonCancel
                 OldValue = StepValue
                 StepValue = WhatValue
                 XtraFuncStep2.ShowDialog()
 
-                If RtnButton = 1 Then
+                If RtnButton = RtnButtonOK Then
                     ModifyCard(e.Node.Tag, SelectStr(IsLang, 232) + Trim(StepValue.ToString))
                 Else
                     StepValue = OldValue
                 End If
 
             Case "STEP3"
-                RtnButton = 0
+                RtnButton = RtnButtonCancel
                 OldValue = StepValue
                 StepValue = WhatValue
                 XtraFuncStep3.ShowDialog()
 
-                If RtnButton = 1 Then
+                If RtnButton = RtnButtonOK Then
                     ModifyCard(e.Node.Tag, SelectStr(IsLang, 233) + Trim(StepValue.ToString))
                 Else
                     StepValue = OldValue
@@ -461,24 +461,24 @@ Partial Public Class FormLorriRel_Main
 
 
             Case "ID"
-                RtnButton = 0
+                RtnButton = RtnButtonCancel
                 OldValue = IDnumber
                 IDnumber = WhatValue
                 XtraFuncID.ShowDialog()
 
-                If RtnButton = 1 Then
+                If RtnButton = RtnButtonOK Then
                     ModifyCard(e.Node.Tag, SelectStr(IsLang, 221) + Trim(IDnumber.ToString))
                 Else
                     IDnumber = OldValue
                 End If
 
             Case "REMOTE"
-                RtnButton = 0
+                RtnButton = RtnButtonCancel
                 OldValue = InnerValue
                 InnerValue = WhatValue
                 XtraFuncRemote.ShowDialog()
 
-                If RtnButton = 1 Then
+                If RtnButton = RtnButtonOK Then
                     ModifyCard(e.Node.Tag, SelectStr(IsLang, 220) + Trim(InnerValue.ToString))
                 Else
                     InnerValue = OldValue

@@ -323,7 +323,7 @@ Partial Public Class FormLorriRel_Main
         '3. 삽입한 카드와 관련된 링크 구성
         RemoveAllLinks()
         CreateAllLinks()
-        PlayWave(5)
+        PlayWave(WAVEINDEX_INSERT)
 
         '4. 클릭된 카드에서 링크를 정렬하고 현재 View 를 리프레쉬
         ReLocateCard()

@@ -14,9 +14,9 @@ Partial Public Class FormLorriRel_Main
 #Region "INSERT Card Logic"
     ''' <summary>
     ''' Splices a new card into the given link, so that origin -&gt; new card -&gt; destination. For
-    ''' a loop (11), a remote (20) or an unpaired condition (16, 18, 43, 44, 45), it also adds the
-    ''' closing card between the new card and the destination. Any exception is caught here and
-    ''' discarded.
+    ''' a loop (FOR), a remote (REMOTE) or an unpaired condition (IF, ELSE, OVER, UNDER, OR), it also
+    ''' adds the closing card between the new card and the destination. Any exception is caught here
+    ''' and discarded.
     ''' </summary>
     Private Sub InsertCard(ByVal CommandString As String, ByVal link As DiagramLink)
         Try
@@ -95,11 +95,11 @@ Partial Public Class FormLorriRel_Main
             sNode.Image = ImageCollection_Card.Images(LorriRel.CardCmd(CmdNumber).ColorType)
             sNode.AnchorPattern = New AnchorPattern(APattern.ToArray(GetType(AnchorPoint)))
             Dim alone_if As Boolean = True
-            ' For 16 and 18, cards are walked backwards by number from the one just above this
+            ' For IF and ELSE, cards are walked backwards by number from the one just above this
             ' slot. Reaching an ENDIF first means any earlier condition is closed, so a closing
             ' card is still added. Reaching any IF/ELSE/OVER/UNDER/OR style card first suppresses
             ' the closing card. A missing number ends the walk with the default kept.
-            If CmdNumber = 16 Or CmdNumber = 18 Then
+            If CmdNumber = CommandCard._If Or CmdNumber = CommandCard._Else Then
                 For i As Integer = TotalCards - 1 To 1 Step -1
                     Application.DoEvents()
                     theNewNode = Diagram.FindNode(Trim(i.ToString))
@@ -128,9 +128,9 @@ Partial Public Class FormLorriRel_Main
                 alone_if = False
                 AloneIf = False
             End If
-            ' Commands 43, 44 and 45 skip the backward scan, so they get an EndIf unless AloneIf
+            ' OVER, UNDER and OR skip the backward scan, so they get an EndIf unless AloneIf
             ' was set.
-            If CmdNumber = 11 Or (alone_if = True And (CmdNumber = 16 Or CmdNumber = 18 Or CmdNumber = 43 Or CmdNumber = 44 Or CmdNumber = 45)) Or CmdNumber = 20 Then
+            If CmdNumber = CommandCard._For Or (alone_if = True And (CmdNumber = CommandCard._If Or CmdNumber = CommandCard._Else Or CmdNumber = CommandCard._Over Or CmdNumber = CommandCard._Under Or CmdNumber = CommandCard._Or)) Or CmdNumber = CommandCard._Remocon Then
                 ' Created at the same spot as the new card. The final position comes from the
                 ' re-layout below.
                 Dim endNode As ShapeNode = Diagram.Factory.CreateShapeNode(Xpos, Ypos, 80, 50, Shapes.Rectangle)
@@ -141,13 +141,13 @@ Partial Public Class FormLorriRel_Main
                         endNode.Font = font2
                 End Select
                 Select Case CmdNumber
-                    Case 11
+                    Case CommandCard._For
                         endNode.Text = SelectStr(IsLang(), 112)
                         endNode.LayoutTraits.Item(CommandStrings) = "Next"
-                    Case 16, 18, 43, 44, 45
+                    Case CommandCard._If, CommandCard._Else, CommandCard._Over, CommandCard._Under, CommandCard._Or
                         endNode.Text = SelectStr(IsLang(), 117)
                         endNode.LayoutTraits.Item(CommandStrings) = "EndIf"
-                    Case 20
+                    Case CommandCard._Remocon
                         endNode.Text = SelectStr(IsLang(), 122)
                         endNode.LayoutTraits.Item(CommandStrings) = "EndRemote"
                 End Select
@@ -175,7 +175,7 @@ Partial Public Class FormLorriRel_Main
                 CreateLink(parentNode, sNode, True, ConnectorType)
                 CreateLink(sNode, childNode, True, "ControlFlow")
             End If
-            PlayWave(5)
+            PlayWave(WAVEINDEX_INSERT)
             ' Cards are renumbered before anything reads the numbers again, for example the
             ' backward scan on the next insert.
             ReNumberCardAlongLink()
@@ -243,7 +243,7 @@ Partial Public Class FormLorriRel_Main
         StartNode.Tag = Trim(TotalCards.ToString)
 
         StartNode.ImageAlign = MindFusion.Drawing.ImageAlign.Stretch
-        StartNode.Image = ImageCollection_Card.Images(LorriRel.CardCmd(1).ColorType)
+        StartNode.Image = ImageCollection_Card.Images(LorriRel.CardCmd(CommandCard._Start).ColorType)
         StartNode.AnchorPattern = New AnchorPattern(APattern.ToArray(GetType(AnchorPoint)))
         TotalCards += 1
         '####################
@@ -271,7 +271,7 @@ Partial Public Class FormLorriRel_Main
         EndNode.Tag = Trim(TotalCards.ToString)
 
         EndNode.ImageAlign = MindFusion.Drawing.ImageAlign.Stretch
-        EndNode.Image = ImageCollection_Card.Images(LorriRel.CardCmd(13).ColorType)
+        EndNode.Image = ImageCollection_Card.Images(LorriRel.CardCmd(CommandCard._End).ColorType)
         EndNode.AnchorPattern = New AnchorPattern(APattern.ToArray(GetType(AnchorPoint)))
 
         CreateLink(StartNode, EndNode, True, "ControlFlow")

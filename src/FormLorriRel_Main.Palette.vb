@@ -87,7 +87,7 @@ Partial Public Class FormLorriRel_Main
         On Error Resume Next
         If e.KeyCode = Keys.Delete And DiagramSelectionRemoveOK Then
             Diagram.Selection.Items.Clear()
-            ModuleLorriRel.PlayWave(6)
+            ModuleLorriRel.PlayWave(WAVEINDEX_RECYCLE)
             ' Cards are renumbered before relinking and relocating, because the layout places each
             ' card by its number. The old links are removed before the chain is rebuilt in the new
             ' order.

@@ -235,7 +235,7 @@ Partial Public Class FormLorriRel_Main
 
                 ' xóa phần tử khỏi ......
                 If MsgBox(SelectStr(IsLang, 9), MsgBoxStyle.Question + MsgBoxStyle.YesNo, SelectStr(IsLang, 10)) = MsgBoxResult.Yes Then
-                    PlayWave(6)
+                    PlayWave(WAVEINDEX_RECYCLE)
                     ' Order matters: remove the card, renumber, rebuild the links, lay the cards
                     ' out again, then save history, so the undo step holds the relinked layout.
                     Diagram.Nodes.Remove(node)

@@ -116,7 +116,7 @@ Public Class FrmDownload
             If CommTimeoutOK Then
                 lblDownloadStatus.ForeColor = Color.Red
                 lblDownloadStatus.Text = SelectStr(IsLang(), 14)
-                PlayWave(2)
+                PlayWave(WAVEINDEX_CHORD)
             ElseIf CommReceiveOK Or RxData > 0 Then
                 lblDownloadStatus.ForeColor = Color.Blue
                 ' A reply of &H6 or &H83 shows the plain success text; any other byte adds "!".
@@ -125,7 +125,7 @@ Public Class FrmDownload
                 Else
                     lblDownloadStatus.Text = SelectStr(IsLang(), 15) & "!"
                 End If
-                PlayWave(0)
+                PlayWave(WAVEINDEX_START)
             End If
 
 

@@ -10,12 +10,12 @@ Public Class XtraFuncBack
     End Sub
 
     Private Sub btnCancel_Click(sender As Object, e As EventArgs) Handles btnCancel.Click
-        My.Forms.FormLorriRel_Main.RtnButton = 0
+        My.Forms.FormLorriRel_Main.RtnButton = FormLorriRel_Main.RtnButtonCancel
         Me.Close()
     End Sub
 
     Private Sub btnOK_Click(sender As Object, e As EventArgs) Handles btnOK.Click
-        My.Forms.FormLorriRel_Main.RtnButton = 1
+        My.Forms.FormLorriRel_Main.RtnButton = FormLorriRel_Main.RtnButtonOK
         ' Stored times ten: item "0.3" becomes 3, its own index, which Load selects again.
         My.Forms.FormLorriRel_Main.RobotDelaySecond = CInt(Val(Me.cbSecond.SelectedItem.ToString) * 10)
         Me.Close()

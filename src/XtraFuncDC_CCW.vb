@@ -9,12 +9,12 @@ Public Class XtraFuncDC_CCW
         Me.cbMotor.SelectedIndex = My.Forms.FormLorriRel_Main.DCmotorNumber
     End Sub
     Private Sub btnCancel_Click(sender As Object, e As EventArgs) Handles btnCancel.Click
-        My.Forms.FormLorriRel_Main.RtnButton = 0
+        My.Forms.FormLorriRel_Main.RtnButton = FormLorriRel_Main.RtnButtonCancel
         Me.Close()
     End Sub
 
     Private Sub btnOK_Click(sender As Object, e As EventArgs) Handles btnOK.Click
-        My.Forms.FormLorriRel_Main.RtnButton = 1
+        My.Forms.FormLorriRel_Main.RtnButton = FormLorriRel_Main.RtnButtonOK
         ' Val reads the item text's leading number; text with none gives 0.
         My.Forms.FormLorriRel_Main.DCmotorNumber = CInt(Val(Me.cbMotor.SelectedItem.ToString))
         Me.Close()

@@ -12,12 +12,12 @@ Public Class XtraFuncDC_CW
     ''' Escape runs this too, through CancelButton.
     ''' </summary>
     Private Sub btnCancel_Click(sender As Object, e As EventArgs) Handles btnCancel.Click
-        My.Forms.FormLorriRel_Main.RtnButton = 0
+        My.Forms.FormLorriRel_Main.RtnButton = FormLorriRel_Main.RtnButtonCancel
         Me.Close()
     End Sub
 
     Private Sub btnOK_Click(sender As Object, e As EventArgs) Handles btnOK.Click
-        My.Forms.FormLorriRel_Main.RtnButton = 1
+        My.Forms.FormLorriRel_Main.RtnButton = FormLorriRel_Main.RtnButtonOK
         My.Forms.FormLorriRel_Main.DCmotorNumber = CInt(Val(Me.cbMotor.SelectedItem.ToString))
         Me.Close()
     End Sub

@@ -10,12 +10,12 @@ Public Class XtraFuncDelay
     End Sub
 
     Private Sub btnCancel_Click(sender As System.Object, e As System.EventArgs) Handles btnCancel.Click
-        My.Forms.FormLorriRel_Main.RtnButton = 0
+        My.Forms.FormLorriRel_Main.RtnButton = FormLorriRel_Main.RtnButtonCancel
         Me.Close()
     End Sub
 
     Private Sub btnOK_Click(sender As System.Object, e As System.EventArgs) Handles btnOK.Click
-        My.Forms.FormLorriRel_Main.RtnButton = 1
+        My.Forms.FormLorriRel_Main.RtnButton = FormLorriRel_Main.RtnButtonOK
         ' Stored as read, without the minus one applied on load.
         My.Forms.FormLorriRel_Main.DelaySecond = CInt(Val(Me.cbSecond.SelectedItem.ToString))
         Me.Close()

@@ -7,12 +7,12 @@ Public Class XtraFuncDelay100
     End Sub
 
     Private Sub btnCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCancel.Click
-        FormLorriRel_Main.RtnButton = 0
+        FormLorriRel_Main.RtnButton = FormLorriRel_Main.RtnButtonCancel
         Me.Close()
     End Sub
 
     Private Sub btnOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOK.Click
-        FormLorriRel_Main.RtnButton = 1
+        FormLorriRel_Main.RtnButton = FormLorriRel_Main.RtnButtonOK
         ' Stores the listed number times ten, so item "0.3" gives 3, which Load selects again as index 2.
         FormLorriRel_Main.DelaySecond100 = Val(cbSecond.SelectedItem.ToString) * 10
         Me.Close()

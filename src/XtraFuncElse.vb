@@ -16,12 +16,12 @@ Public Class XtraFuncElse
     End Sub
 
     Private Sub btnCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCancel.Click
-        FormLorriRel_Main.RtnButton = 0
+        FormLorriRel_Main.RtnButton = FormLorriRel_Main.RtnButtonCancel
         Me.Close()
     End Sub
 
     Private Sub btnOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOK.Click
-        FormLorriRel_Main.RtnButton = 1
+        FormLorriRel_Main.RtnButton = FormLorriRel_Main.RtnButtonOK
         FormLorriRel_Main.InnerValue = Val(cbValue.SelectedItem.ToString)
         Me.Close()
     End Sub

@@ -7,12 +7,12 @@ Public Class XtraFuncFor
     End Sub
 
     Private Sub btnCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCancel.Click
-        FormLorriRel_Main.RtnButton = 0
+        FormLorriRel_Main.RtnButton = FormLorriRel_Main.RtnButtonCancel
         Me.Close()
     End Sub
 
     Private Sub btnOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOK.Click
-        FormLorriRel_Main.RtnButton = 1
+        FormLorriRel_Main.RtnButton = FormLorriRel_Main.RtnButtonOK
         ' Stores the number read from the item text, not the index.
         FormLorriRel_Main.ForCount = Val(cbCount.SelectedItem.ToString)
         Me.Close()

@@ -6,13 +6,13 @@ Public Class XtraFuncGoto
     End Sub
 
     Private Sub btnCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCancel.Click
-        ' RtnButton tells the main window 0 for Cancel and 1 for OK.
-        FormLorriRel_Main.RtnButton = 0
+        ' RtnButton tells the main window RtnButtonCancel for Cancel and RtnButtonOK for OK.
+        FormLorriRel_Main.RtnButton = FormLorriRel_Main.RtnButtonCancel
         Me.Close()
     End Sub
 
     Private Sub btnOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOK.Click
-        FormLorriRel_Main.RtnButton = 1
+        FormLorriRel_Main.RtnButton = FormLorriRel_Main.RtnButtonOK
         FormLorriRel_Main.PositionNumber = Val(cbPosition.SelectedItem.ToString())
         Me.Close()
     End Sub

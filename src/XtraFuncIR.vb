@@ -9,12 +9,12 @@ Public Class XtraFuncIR
     End Sub
 
     Private Sub btnCancel_Click(sender As Object, e As EventArgs) Handles btnCancel.Click
-        FormLorriRel_Main.RtnButton = 0
+        FormLorriRel_Main.RtnButton = FormLorriRel_Main.RtnButtonCancel
         Me.Close()
     End Sub
 
     Private Sub btnOK_Click(sender As Object, e As EventArgs) Handles btnOK.Click
-        FormLorriRel_Main.RtnButton = 1
+        FormLorriRel_Main.RtnButton = FormLorriRel_Main.RtnButtonOK
         ' All four buttons share one container, so only one is checked and one line applies.
         If rbIn0.Checked Then FormLorriRel_Main.SelectInPort = 0
         If rbIn1.Checked Then FormLorriRel_Main.SelectInPort = 1

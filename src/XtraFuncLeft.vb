@@ -11,12 +11,12 @@ Public Class XtraFuncLeft
     End Sub
 
     Private Sub btnCancel_Click(sender As System.Object, e As System.EventArgs) Handles btnCancel.Click
-        FormLorriRel_Main.RtnButton = 0
+        FormLorriRel_Main.RtnButton = FormLorriRel_Main.RtnButtonCancel
         Me.Close()
     End Sub
 
     Private Sub btnOK_Click(sender As System.Object, e As System.EventArgs) Handles btnOK.Click
-        FormLorriRel_Main.RtnButton = 1
+        FormLorriRel_Main.RtnButton = FormLorriRel_Main.RtnButtonOK
         ' Stores ten times the item's number, so item "0.3" gives 3, its own index.
         FormLorriRel_Main.RobotDelaySecond = Val(cbSecond.SelectedItem.ToString()) * 10
         Me.Close()

@@ -26,7 +26,7 @@ Public Class XtraFuncOff
     ''' Esc also runs this through CancelButton, and SelectOutPort is left unchanged.
     ''' </summary>
     Private Sub btnCancel_Click(sender As System.Object, e As System.EventArgs) Handles btnCancel.Click
-        FormLorriRel_Main.RtnButton = 0
+        FormLorriRel_Main.RtnButton = FormLorriRel_Main.RtnButtonCancel
         Me.Close()
     End Sub
 
@@ -35,7 +35,7 @@ Public Class XtraFuncOff
     ''' RtnButton keeps its old value.
     ''' </summary>
     Private Sub btnOK_Click(sender As System.Object, e As System.EventArgs) Handles btnOK.Click
-        FormLorriRel_Main.RtnButton = 1
+        FormLorriRel_Main.RtnButton = FormLorriRel_Main.RtnButtonOK
         If rbOut0.Checked = True Then
             FormLorriRel_Main.SelectOutPort = 0
         End If

@@ -63,13 +63,13 @@ Public Class XtraFuncRemote
     End Sub
 
     Private Sub btnCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCancel.Click
-        ' RtnButton 0 marks cancel, and InnerValue keeps its old value.
-        FormLorriRel_Main.RtnButton = 0
+        ' RtnButtonCancel marks cancel, and InnerValue keeps its old value.
+        FormLorriRel_Main.RtnButton = FormLorriRel_Main.RtnButtonCancel
         Me.Close()
     End Sub
 
     Private Sub btnOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOK.Click
-        FormLorriRel_Main.RtnButton = 1
+        FormLorriRel_Main.RtnButton = FormLorriRel_Main.RtnButtonOK
         ' Val takes the leading number of the item text. Load reads this value back as an index,
         ' so each item's number must equal its position.
         FormLorriRel_Main.InnerValue = Val(cbValue.SelectedItem.ToString)
@@ -86,32 +86,32 @@ Public Class XtraFuncRemote
 
         Dim rtnValue As Integer = 0
         If x >= 63 And x <= 76 And y >= 49 And y <= 62 Then
-            rtnValue = 1
+            rtnValue = Button_Up
         End If
 
         If x >= 63 And x <= 76 And y >= 83 And y <= 95 Then
-            rtnValue = 2
+            rtnValue = Button_Down
         End If
 
         If x >= 45 And x <= 63 And y >= 65 And y <= 79 Then
-            rtnValue = 3
+            rtnValue = Button_Left
         End If
 
         If x >= 79 And x <= 93 And y >= 65 And y <= 79 Then
-            rtnValue = 4
+            rtnValue = Button_Right
         End If
 
 
         If x >= 132 And x <= 151 And y >= 77 And y <= 95 Then
-            rtnValue = 5
+            rtnValue = Button_A
         End If
 
         If x >= 158 And x <= 177 And y >= 63 And y <= 83 Then
-            rtnValue = 6
+            rtnValue = Button_B
         End If
 
         If x >= 186 And x <= 205 And y >= 57 And y <= 76 Then
-            rtnValue = 7
+            rtnValue = Button_C
         End If
 
         strResult = rtnValue

@@ -12,12 +12,12 @@ Public Class XtraFuncRight
     End Sub
 
     Private Sub btnCancel_Click(sender As Object, e As EventArgs) Handles btnCancel.Click
-        FormLorriRel_Main.RtnButton = 0
+        FormLorriRel_Main.RtnButton = FormLorriRel_Main.RtnButtonCancel
         Me.Close()
     End Sub
 
     Private Sub btnOK_Click(sender As Object, e As EventArgs) Handles btnOK.Click
-        FormLorriRel_Main.RtnButton = 1
+        FormLorriRel_Main.RtnButton = FormLorriRel_Main.RtnButtonOK
         ' Val takes the leading number of the item text, so item "0.5" stores 5, its own index.
         FormLorriRel_Main.RobotDelaySecond = CInt(Val(cbSecond.SelectedItem.ToString) * 10)
         Me.Close()

@@ -8,12 +8,12 @@ Public Class XtraFuncSignal
     End Sub
 
     Private Sub btnCancel_Click(sender As Object, e As EventArgs) Handles btnCancel.Click
-        My.Forms.FormLorriRel_Main.RtnButton = 0
+        My.Forms.FormLorriRel_Main.RtnButton = FormLorriRel_Main.RtnButtonCancel
         Me.Close()
     End Sub
 
     Private Sub btnOK_Click(sender As Object, e As EventArgs) Handles btnOK.Click
-        My.Forms.FormLorriRel_Main.RtnButton = 1
+        My.Forms.FormLorriRel_Main.RtnButton = FormLorriRel_Main.RtnButtonOK
         My.Forms.FormLorriRel_Main.SignalPortNumber = CInt(Val(Me.cbPort.SelectedItem.ToString))
         Me.Close()
     End Sub

@@ -8,12 +8,12 @@ Public Class XtraFuncSwitch
         If FormLorriRel_Main.SelectInPort = 3 Then rbIn3.Checked = True
     End Sub
     Private Sub btnCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCancel.Click
-        FormLorriRel_Main.RtnButton = 0
+        FormLorriRel_Main.RtnButton = FormLorriRel_Main.RtnButtonCancel
         Me.Close()
     End Sub
 
     Private Sub btnOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOK.Click
-        FormLorriRel_Main.RtnButton = 1
+        FormLorriRel_Main.RtnButton = FormLorriRel_Main.RtnButtonOK
         ' The four buttons share one container, so only one is checked and exactly one assignment
         ' runs; Cancel leaves SelectInPort unchanged.
         If rbIn0.Checked Then FormLorriRel_Main.SelectInPort = 0
