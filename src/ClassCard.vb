@@ -1249,7 +1249,6 @@ Start_Line:
         Dim nodeCount As Integer
 
 
-        idnum = New ShapeNode
         With FormLorriRel_Main
 
             nodeCount = .Diagram.Nodes.Count

@@ -12,20 +12,20 @@ Partial Public Class FormLorriRel_Main
         dragItem = "Remote"
         ' Status bar hints sit 100 above the command number in the SelectStr table, so command 5
         ' shows string 105.
-        SB_Buffer.Caption = SelectStr(IsLang, LorriRel.GetCardCmdNumber(CStr(dragItem)) + 100)
+        SB_Buffer.Caption = SelectStr(IsLang, LorriRel.GetCardCmdNumber(dragItem) + 100)
         Me.DoDragDrop(dragItem, DragDropEffects.Copy)
     End Sub
 
     Private Sub cEndRemote_LinkPressed(sender As Object, e As NavBarLinkEventArgs) Handles cEndRemote.LinkPressed
         dragItem = "EndRemote"
-        SB_Buffer.Caption = SelectStr(IsLang, LorriRel.GetCardCmdNumber(CStr(dragItem)) + 100)
+        SB_Buffer.Caption = SelectStr(IsLang, LorriRel.GetCardCmdNumber(dragItem) + 100)
         Me.DoDragDrop(dragItem, DragDropEffects.Copy)
     End Sub
 
     Private Sub ReNumberCardAlongLink()
         On Error Resume Next
         Dim No As Integer
-        Dim SelectNode As New ShapeNode
+        Dim SelectNode As ShapeNode
         ' Renumbering starts from the card tagged "1". If there is none, tags and TotalCards stay
         ' unchanged.
         SelectNode = Diagram.FindNode("1")
@@ -68,7 +68,7 @@ Partial Public Class FormLorriRel_Main
         Dim CardCmdNumber As Integer = 0
         Dim font As Font
         Dim fontU As Font
-        Dim SelectNode As New ShapeNode
+        Dim SelectNode As ShapeNode
 
         SelectNode = Diagram.FindNode(CardTag)
         If Object.Equals(SelectNode, Nothing) Then Exit Sub
@@ -76,7 +76,6 @@ Partial Public Class FormLorriRel_Main
         ' Spaces are dropped before parsing, so " A = 10 " is handled as "A=10".
         Dim tmpCardText As String = RemoveSpace(CardText)
         AnalyzeCommandString(tmpCardText, CardCommand, CardCmdNumber)
-        Dim tmpCardCmdNumber As Integer = LorriRel.GetCardCmdNumber(CardCommand)
 
         ' In English mode the text is stored as typed. Otherwise it is rebuilt from the command
         ' table in English.

@@ -23,7 +23,7 @@ Partial Public Class FormLorriRel_Main
         dragItem = "If"
         ' catch the dragged button
         ' and store it for the drag and drop operation
-        SB_Buffer.Caption = SelectStr(IsLang(), LorriRel.GetCardCmdNumber(CStr(dragItem)) + 100)
+        SB_Buffer.Caption = SelectStr(IsLang(), LorriRel.GetCardCmdNumber(dragItem) + 100)
         ' DoDragDrop blocks until the drop ends, so the caption set above stays visible for the
         ' whole drag.
         DoDragDrop(dragItem, DragDropEffects.Copy)

@@ -526,7 +526,7 @@ Partial Public Class FormLorriRel_Main
         CardValue = 1
         DValue = 1
 
-        Dim TempNode As New MindFusion.Diagramming.ShapeNode
+        Dim TempNode As MindFusion.Diagramming.ShapeNode
 
         ' The first pass finds the highest tag. Val gives 0 for a tag that is not numeric, so such
         ' cards never raise MaxValue and are never renumbered.

@@ -17,8 +17,8 @@ Partial Public Class FormLorriRel_Main
     Private Sub CreateAllLinks()
         On Error Resume Next
         Dim i As Integer, j As Integer
-        Dim nShapeStart As New ShapeNode
-        Dim nShapeEnd As New ShapeNode
+        Dim nShapeStart As ShapeNode
+        Dim nShapeEnd As ShapeNode
 
         '2. 카드의 링크 구성
         TotalCards = Diagram.Nodes.Count
@@ -285,7 +285,7 @@ Partial Public Class FormLorriRel_Main
         On Error Resume Next
         Dim i As Integer, cCmd As Integer, cParam As Integer, tmpCmd As String, nCards As Integer
         Dim j As Integer
-        Dim nShapeStart As New ShapeNode
+        Dim nShapeStart As ShapeNode
         tmpCmd = ""
         ' Pasting needs exactly one selected link and no selected nodes. The link's destination
         ' card is where the insert goes.
@@ -338,7 +338,7 @@ Partial Public Class FormLorriRel_Main
     '카드 명령어 변환
     Private Sub ConvertCard()
         On Error Resume Next
-        Dim nShapeStart As New ShapeNode
+        Dim nShapeStart As ShapeNode
         nShapeStart = Diagram.FindNode("1")
         If Object.Equals(nShapeStart, Nothing) Then Exit Sub
         ' If card 1 reads "START", the text is converted to the interface language. Otherwise it
@@ -355,7 +355,7 @@ Partial Public Class FormLorriRel_Main
     Private Sub ConvertCardText(ByVal ConvertLang As String)
         Dim cCmd As Integer, cParam As Integer, tmpCmd As String
         Dim j As Integer
-        Dim nShapeStart As New ShapeNode
+        Dim nShapeStart As ShapeNode
         Dim font_K As Font, font_E As Font, font_J As Font
         tmpCmd = ""
         font_K = New Font("굴림", 10, FontStyle.Bold)

@@ -26,7 +26,7 @@ Partial Public Class FormLorriRel_Main
                 childNode = .Destination
             End With
             Dim ConvertCmd As String = "" 'Input Window Command
-            Dim theNewNode As New ShapeNode
+            Dim theNewNode As ShapeNode
             ' This local shadows the form's TotalCards field. It is the slot number after the
             ' link's origin card. For example, an origin tagged "3" puts the new card at position
             ' 4, and a non-numeric tag gives Val 0, so position 1.

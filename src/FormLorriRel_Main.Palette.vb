@@ -12,7 +12,7 @@ Partial Public Class FormLorriRel_Main
 
         On Error Resume Next
 
-        Dim tnode As New MindFusion.Diagramming.ShapeNode
+        Dim tnode As MindFusion.Diagramming.ShapeNode
         Dim Count As Integer, n As Integer = 0
         Dim ItemType As String
 
@@ -185,7 +185,7 @@ Partial Public Class FormLorriRel_Main
         Dim card As MindFusion.Diagramming.DiagramNode
         Dim value As Integer
         Dim x, y As Single
-        Dim n As New MindFusion.Diagramming.ShapeNode
+        Dim n As MindFusion.Diagramming.ShapeNode
         ' With no card "1" the diagram is treated as empty and nothing is moved.
         n = Diagram.FindNode("1")
         If Object.Equals(n, Nothing) Then

@@ -130,19 +130,18 @@ Partial Public Class FormLorriRel_Main
         On Error Resume Next
         Dim I As Integer
         Dim N As Integer
-        Dim Oldstart As Integer = 0
-        Dim NodeOld As ShapeNode = New ShapeNode()
-        Dim NodeNext As ShapeNode = New ShapeNode()
+        Dim NodeOld As ShapeNode
+        Dim NodeNext As ShapeNode
         Dim NodeDes As ShapeNode
         'Lấy phần tử từ bảng
         For I = 1 To TotalCards - 1
             ' Lets the form handle pending messages on each card while the relinking runs.
             System.Windows.Forms.Application.DoEvents()
             ' Cards are looked up by their sequence number as text, so card 3 is found as "3".
-            NodeOld = CType(Diagram.FindNode(Trim(I.ToString)), ShapeNode)
+            NodeOld = Diagram.FindNode(Trim(I.ToString))
             If Not Object.Equals(NodeOld, Nothing) Then
                 N = I + 1
-                NodeNext = CType(Diagram.FindNode(Trim(N.ToString)), ShapeNode)
+                NodeNext = Diagram.FindNode(Trim(N.ToString))
                 If Not Object.Equals(NodeNext, Nothing) Then
                     ' Kiểm tra xem nó có nút có tọa độ...
                     If NodeOld.OutgoingLinks.Count = 0 Then
@@ -150,10 +149,9 @@ Partial Public Class FormLorriRel_Main
                     Else
                         'Kiểm tra xem liên kết có phải là con trỏ đích hay không....
                         'Nếu tất cả đều giống nhau thì bỏ qua UP.......
-                        NodeDes = New ShapeNode()
                         ' Only the first outgoing link is checked. When it already reaches the
                         ' next card, nothing is changed.
-                        NodeDes = CType(NodeOld.OutgoingLinks(0).Destination, ShapeNode)
+                        NodeDes = NodeOld.OutgoingLinks(0).Destination
                         If Not Object.Equals(NodeDes, NodeNext) Then
                             ' Giải phóng tất cả liên kết này...........
                             Diagram.Links.Remove(NodeOld.OutgoingLinks(0))
@@ -189,7 +187,7 @@ Partial Public Class FormLorriRel_Main
         For Each node In Diagram.Selection.Nodes
 
             System.Windows.Forms.Application.DoEvents()
-            Itemcommand = CType(node.LayoutTraits(WorkflowItemId), String)
+            Itemcommand = node.LayoutTraits(WorkflowItemId)
             If Itemcommand = "START" Or Itemcommand = "END" Then
                 OKdel = False
             End If
@@ -228,7 +226,7 @@ Partial Public Class FormLorriRel_Main
             Dim node As DiagramNode = e.Node
             Diagram.Selection.Clear()
             node.Selected = True
-            Dim ItemCommand As String = CType(node.LayoutTraits(WorkflowItemId), String)
+            Dim ItemCommand As String = node.LayoutTraits(WorkflowItemId)
             If ItemCommand = "START" Or ItemCommand = "END" Then
                 MsgBox(SelectStr(IsLang, 7), MsgBoxStyle.Critical, SelectStr(IsLang, 8))
             Else
@@ -533,7 +531,7 @@ Partial Public Class FormLorriRel_Main
         dragItem = "Random"
         ' The status text index is the card number plus 100, so a card number of 5 reads string
         ' 105.
-        SB_Buffer.Caption = SelectStr(IsLang, LorriRel.GetCardCmdNumber(CType(dragItem, String)) + 100)
+        SB_Buffer.Caption = SelectStr(IsLang, LorriRel.GetCardCmdNumber(dragItem) + 100)
         DoDragDrop(dragItem, DragDropEffects.Copy)
     End Sub
 
@@ -541,21 +539,21 @@ Partial Public Class FormLorriRel_Main
         ' Kiểm tra xem Aloneif=true có nghĩa là sắp đi vào.....
         AloneIf = True
         dragItem = "Over"
-        SB_Buffer.Caption = SelectStr(IsLang, LorriRel.GetCardCmdNumber(CType(dragItem, String)) + 100)
+        SB_Buffer.Caption = SelectStr(IsLang, LorriRel.GetCardCmdNumber(dragItem) + 100)
         DoDragDrop(dragItem, DragDropEffects.Copy)
     End Sub
 
     Private Sub cUnder_LinkPressed(ByVal sender As System.Object, ByVal e As DevExpress.XtraNavBar.NavBarLinkEventArgs) Handles cUnder.LinkPressed
         AloneIf = True
         dragItem = "Under"
-        SB_Buffer.Caption = SelectStr(IsLang, LorriRel.GetCardCmdNumber(CType(dragItem, String)) + 100)
+        SB_Buffer.Caption = SelectStr(IsLang, LorriRel.GetCardCmdNumber(dragItem) + 100)
         DoDragDrop(dragItem, DragDropEffects.Copy)
     End Sub
 
     Private Sub cOR_LinkPressed(ByVal sender As System.Object, ByVal e As DevExpress.XtraNavBar.NavBarLinkEventArgs) Handles cOR.LinkPressed
         AloneIf = True
         dragItem = "Or"
-        SB_Buffer.Caption = SelectStr(IsLang, LorriRel.GetCardCmdNumber(CType(dragItem, String)) + 100)
+        SB_Buffer.Caption = SelectStr(IsLang, LorriRel.GetCardCmdNumber(dragItem) + 100)
         DoDragDrop(dragItem, DragDropEffects.Copy)
     End Sub
 

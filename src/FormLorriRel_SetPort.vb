@@ -65,7 +65,7 @@ Public Class FormLorriRel_SetPort
         End If
 
         ' Seconds back to milliseconds, e.g. 5 becomes 5000.
-        PCCOmmPortTimeOut = CInt(Val(TrackBarTimeOut.Value * 1000))
+        PCCOmmPortTimeOut = TrackBarTimeOut.Value * 1000
 
         FormLorriRel_Main.SB_PORT.Caption = PCCommPortName
 

@@ -2,15 +2,9 @@ Public Class FormLorriRel_Wait
 
     Private Sub FormLorriRel_Wait_Load(sender As System.Object, e As System.EventArgs) Handles MyBase.Load
         On Error Resume Next
-        Dim p As Integer
-        Dim q As Integer
-
         ' Centers over the main window, e.g. 100 + 800/2 - 200/2 = 400.
-        p = CInt(FormLorriRel_Main.Left + CInt(FormLorriRel_Main.Width / 2) - Me.Width / 2)
-        q = CInt(FormLorriRel_Main.Top + CInt(FormLorriRel_Main.Height / 2) - Me.Height / 2)
-
-        Me.Left = p
-        Me.Top = q
+        Me.Left = CInt(FormLorriRel_Main.Left + CInt(FormLorriRel_Main.Width / 2) - Me.Width / 2)
+        Me.Top = CInt(FormLorriRel_Main.Top + CInt(FormLorriRel_Main.Height / 2) - Me.Height / 2)
         CheckTimer.Enabled = True
     End Sub
 

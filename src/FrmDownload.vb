@@ -25,7 +25,6 @@ Public Class FrmDownload
 
     Private Sub btnDownload_Click(sender As Object, e As EventArgs) Handles btnDownload.Click
         Dim TotalBuf As Integer
-        Dim DataBuf(0) As Byte
         Dim DataPtr As Integer
         Dim TotalData() As Byte
         Dim Checksum As Long
@@ -61,7 +60,7 @@ Public Class FrmDownload
 
             '-- Calculate Checksum --
             DataPtr = 2
-            Checksum = CByte(TotalData(0) + TotalData(1))
+            Checksum = TotalData(0) + TotalData(1)
 
             '-- Send Commands --
             For i = 1 To FormLorriRel_Main.LorriRel.TotalObjNum
@@ -152,7 +151,7 @@ Public Class FrmDownload
         If sp.IsOpen Then Exit Sub
         '-- Initialize communication port --
         sp.PortName = PCCommPortName
-        sp.BaudRate = &H12C0
+        sp.BaudRate = 4800
     End Sub
     Private Sub sp_DataReceived(sender As System.Object, e As System.IO.Ports.SerialDataReceivedEventArgs) Handles sp.DataReceived
         RxData = sp.ReadByte()

@@ -92,13 +92,6 @@ Module ModuleLorriRel
   End Function
 
   Public Sub SendKeyMessage(ByVal hwnd As Integer, ByVal CtrlKey As Boolean, ByVal KeysCode As Integer, ByVal KeyCode As Integer)
-    Dim ptr As System.IntPtr
-    Dim pft As System.IntPtr
-
-    ptr = New IntPtr(&H220001)
-    pft = New IntPtr(-1071513599)
-    ptr = New IntPtr(&H11D0001)
-    pft = New IntPtr(-1055064063)
     ' &H11 is the Win32 virtual-key code for Ctrl. It is pressed before the key and released after
     ' it, so the key arrives as a Ctrl combination.
     If CtrlKey Then SendMessage(hwnd, WM_KEYDOWN, &H11, "0")
@@ -399,8 +392,7 @@ Module ModuleLorriRel
   End Sub
 
   Public Function IsLang() As String
-    Dim Str As String = FormLorriRel_Main.Lang()
-    IsLang = Str
+    IsLang = FormLorriRel_Main.Lang()
   End Function
 
   ''' <summary>

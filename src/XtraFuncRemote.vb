@@ -82,8 +82,6 @@ Public Class XtraFuncRemote
     ''' the later test would win.
     ''' </summary>
     Private Function IsButton(ByVal x As Integer, ByVal y As Integer) As Integer
-        Dim strResult As Integer
-
         Dim rtnValue As Integer = 0
         If x >= 63 And x <= 76 And y >= 49 And y <= 62 Then
             rtnValue = Button_Up
@@ -114,9 +112,7 @@ Public Class XtraFuncRemote
             rtnValue = Button_C
         End If
 
-        strResult = rtnValue
-
-        Return strResult
+        Return rtnValue
 
     End Function
     Private CurrentX As Integer
@@ -230,7 +226,6 @@ Public Class XtraFuncRemote
     ''' unchanged.
     ''' </summary>
     Private Function IRkey() As Integer
-        Dim strResult As Integer
         Dim rtnValue As Integer = -1
 
         If CheckBoxA.Checked Then
@@ -256,9 +251,7 @@ Public Class XtraFuncRemote
 
         End If
 
-        strResult = rtnValue
-
-        Return strResult
+        Return rtnValue
     End Function
 
     Private Sub rbUp_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles rbUp.CheckedChanged

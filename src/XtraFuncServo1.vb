@@ -21,7 +21,7 @@ Public Class XtraFuncServo1
         Dim TxDataBuffer(0) As Byte
         Try
             ' Slider 0 to 20 on servo 1 gives bytes 10 to 30; each next servo adds 30.
-            TxDataBuffer(0) = CByte(CByte((ServoNo - 1) * 30) + 10 + CByte(ServoValue))
+            TxDataBuffer(0) = CByte((ServoNo - 1) * 30 + 10 + ServoValue)
             ' Every send opens and closes the port and blocks the UI for about 200 ms; any failure
             ' is swallowed, the port closed again.
             sp.Open()
