@@ -1243,7 +1243,7 @@ Start_Line:
     Public Function MakeCardToCommandString() As String
 
         Dim i As Integer
-        Dim idnum As ShapeNode
+        Dim node As ShapeNode
         Dim result As String = ""
 
         Dim nodeCount As Integer
@@ -1259,11 +1259,11 @@ Start_Line:
                 ' Cards are read by node id "1", "2" and so on up to the node count, so program
                 ' order is id order, not position on the diagram. An id that finds no node is
                 ' skipped.
-                idnum = .Diagram.FindNode(Trim(i.ToString))
-                If Equals(idnum, Nothing) Then
+                node = .Diagram.FindNode(Trim(i.ToString))
+                If Equals(node, Nothing) Then
                 Else
                     ' 카드내 문자열 정보 가져오기 -CS 부분
-                    result = result + UCase(idnum.LayoutTraits(CommandStrings)) + vbNewLine
+                    result = result + UCase(node.LayoutTraits(CommandStrings)) + vbNewLine
 
                 End If
             Next

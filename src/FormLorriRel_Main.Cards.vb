@@ -65,9 +65,9 @@ Partial Public Class FormLorriRel_Main
         On Error Resume Next
         Dim CmdStr As String = ""
         Dim CardCommand As String = ""
-        Dim CardCmdNumber As Integer = 0
-        Dim font As Font
-        Dim fontU As Font
+        Dim CardPara As Integer = 0
+        Dim font_J As Font
+        Dim font_K As Font
         Dim SelectNode As ShapeNode
 
         SelectNode = Diagram.FindNode(CardTag)
@@ -75,20 +75,20 @@ Partial Public Class FormLorriRel_Main
 
         ' Spaces are dropped before parsing, so " A = 10 " is handled as "A=10".
         Dim tmpCardText As String = RemoveSpace(CardText)
-        AnalyzeCommandString(tmpCardText, CardCommand, CardCmdNumber)
+        AnalyzeCommandString(tmpCardText, CardCommand, CardPara)
 
         ' In English mode the text is stored as typed. Otherwise it is rebuilt from the command
         ' table in English.
         If IsLang() <> "E" Then CmdStr = ConvertToEnglish(tmpCardText) Else CmdStr = tmpCardText
 
-        fontU = New Font("굴림", 10.0!, FontStyle.Bold)
-        font = New Font("MS UI Gothic", 10.0!, FontStyle.Bold)
+        font_K = New Font("굴림", 10.0!, FontStyle.Bold)
+        font_J = New Font("MS UI Gothic", 10.0!, FontStyle.Bold)
         ' For English no font is set, so the node keeps whatever font it already has.
         Select Case Lang()
             Case "K"
-                SelectNode.Font = fontU
+                SelectNode.Font = font_K
             Case "J"
-                SelectNode.Font = font
+                SelectNode.Font = font_J
         End Select
 
         ' The caption keeps the text as entered, spaces included. Only the stored command is
@@ -146,8 +146,8 @@ Partial Public Class FormLorriRel_Main
     Private Sub CreateCard(Lang As String, CardNum As Integer, CardCommand As String, CardPara As Integer)
         On Error Resume Next
         Dim Node As ShapeNode = Diagram.Factory.CreateShapeNode(defaultPosition, MindFusion.Diagramming.Shapes.Rectangle)
-        Dim font As Font
-        Dim fontU As Font
+        Dim font_J As Font
+        Dim font_K As Font
         Dim anchors1 As AnchorPoint = New AnchorPoint(50, 0, True, False, MarkStyle.Cross)
         Dim anchors2 As AnchorPoint = New AnchorPoint(50, 100, False, True, MarkStyle.Cross)
 
@@ -158,13 +158,13 @@ Partial Public Class FormLorriRel_Main
         anchorArray.Add(anchors1.Clone)
         anchorArray.Add(anchors2.Clone)
 
-        fontU = New Font("굴림", 10.0!, FontStyle.Bold)
-        font = New Font("MS UI Gothic", 10.0!, FontStyle.Bold)
+        font_K = New Font("굴림", 10.0!, FontStyle.Bold)
+        font_J = New Font("MS UI Gothic", 10.0!, FontStyle.Bold)
         Select Case Lang
             Case "K"
-                Node.Font = fontU
+                Node.Font = font_K
             Case "J"
-                Node.Font = font
+                Node.Font = font_J
         End Select
 
         Node.EnabledHandles = AdjustmentHandles.Move

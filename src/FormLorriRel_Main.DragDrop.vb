@@ -584,13 +584,13 @@ Partial Public Class FormLorriRel_Main
         Command = "" : CommandPara = -1
         ' InStr is 1-based and returns 0 when "=" is absent, so only a value above 1 leaves a
         ' non-empty name on the left.
-        Dim EqualMarcPosition As Integer = InStr(CommandString, "=")
+        Dim EqualMarkPosition As Integer = InStr(CommandString, "=")
         If CommandString.Length < 2 Then Exit Sub
-        If EqualMarcPosition > 1 Then
-            Command = Trim(Microsoft.VisualBasic.Left(CommandString, EqualMarcPosition - 1))
+        If EqualMarkPosition > 1 Then
+            Command = Trim(Microsoft.VisualBasic.Left(CommandString, EqualMarkPosition - 1))
             ' Val reads only the leading number after "=", so "For=3x" gives 3 and "For=abc" gives
             ' 0. Its Double result is rounded to Integer, so "7.6" gives 8.
-            CommandPara = Val(Microsoft.VisualBasic.Mid(CommandString, EqualMarcPosition + 1))
+            CommandPara = Val(Microsoft.VisualBasic.Mid(CommandString, EqualMarkPosition + 1))
         Else
             Command = Trim(CommandString) : CommandPara = -1
         End If

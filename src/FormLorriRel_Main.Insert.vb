@@ -26,7 +26,7 @@ Partial Public Class FormLorriRel_Main
                 childNode = .Destination
             End With
             Dim ConvertCmd As String = "" 'Input Window Command
-            Dim theNewNode As ShapeNode
+            Dim earlierNode As ShapeNode
             ' This local shadows the form's TotalCards field. It is the slot number after the
             ' link's origin card. For example, an origin tagged "3" puts the new card at position
             ' 4, and a non-numeric tag gives Val 0, so position 1.
@@ -65,15 +65,15 @@ Partial Public Class FormLorriRel_Main
             Dim ConnectorType As String = link.LayoutTraits.Item(Connector).ToString
             Diagram.Links.Remove(link)
 
-            Dim font1 As Font
-            font1 = New Font("굴림", 10, FontStyle.Bold)
-            Dim font2 As Font
-            font2 = New Font("MS UI Gothic", 10, FontStyle.Bold)
+            Dim font_K As Font
+            font_K = New Font("굴림", 10, FontStyle.Bold)
+            Dim font_J As Font
+            font_J = New Font("MS UI Gothic", 10, FontStyle.Bold)
             Select Case IsLang()
                 Case "K"
-                    sNode.Font = font1
+                    sNode.Font = font_K
                 Case "J"
-                    sNode.Font = font2
+                    sNode.Font = font_J
             End Select
             ' The visible text keeps the command as typed. The CommandStrings trait stores the
             ' space-stripped English form, which later scans compare against.
@@ -102,10 +102,10 @@ Partial Public Class FormLorriRel_Main
             If CmdNumber = CommandCard._If Or CmdNumber = CommandCard._Else Then
                 For i As Integer = TotalCards - 1 To 1 Step -1
                     Application.DoEvents()
-                    theNewNode = Diagram.FindNode(Trim(i.ToString))
-                    If Equals(theNewNode, Nothing) Then Exit For
+                    earlierNode = Diagram.FindNode(Trim(i.ToString))
+                    If Equals(earlierNode, Nothing) Then Exit For
                     ' Uppercased so the stored "EndIf" of closing cards matches "ENDIF" below.
-                    Dim cardCommand As String = UCase(theNewNode.LayoutTraits(CommandStrings))
+                    Dim cardCommand As String = UCase(earlierNode.LayoutTraits(CommandStrings))
                     Select Case cardCommand
                         Case "만약끝", "ENDIF", "もし終"
                             'X 만약 다음에 초과 명령 있을 수 없다 Break
@@ -136,9 +136,9 @@ Partial Public Class FormLorriRel_Main
                 Dim endNode As ShapeNode = Diagram.Factory.CreateShapeNode(Xpos, Ypos, 80, 50, Shapes.Rectangle)
                 Select Case Lang()
                     Case "K"
-                        endNode.Font = font1
+                        endNode.Font = font_K
                     Case "J"
-                        endNode.Font = font2
+                        endNode.Font = font_J
                 End Select
                 Select Case CmdNumber
                     Case CommandCard._For
@@ -205,10 +205,10 @@ Partial Public Class FormLorriRel_Main
         TotalCards = 1  'Total nos. of card
 
         Dim StartNode As ShapeNode = Diagram.Factory.CreateShapeNode(defaultPosition, Shapes.Rectangle)
-        Dim font1 As Font
-        font1 = New Font("굴림", 10, FontStyle.Bold)
-        Dim font2 As Font
-        font2 = New Font("MS UI Gothic", 10, FontStyle.Bold)
+        Dim font_K As Font
+        font_K = New Font("굴림", 10, FontStyle.Bold)
+        Dim font_J As Font
+        font_J = New Font("MS UI Gothic", 10, FontStyle.Bold)
 
 
         Dim APattern As ArrayList
@@ -220,9 +220,9 @@ Partial Public Class FormLorriRel_Main
         APattern.Add(anchor2.Clone)
         Select Case IsLang()
             Case "K"
-                StartNode.Font = font1
+                StartNode.Font = font_K
             Case "J"
-                StartNode.Font = font2
+                StartNode.Font = font_J
         End Select
         StartNode.Text = SelectStr(IsLang(), 201)
         StartNode.EnabledHandles = AdjustmentHandles.Move
@@ -250,9 +250,9 @@ Partial Public Class FormLorriRel_Main
         Dim EndNode As ShapeNode = Diagram.Factory.CreateShapeNode(defaultPosition, Shapes.Rectangle)
         Select Case IsLang()
             Case "K"
-                EndNode.Font = font1
+                EndNode.Font = font_K
             Case "J"
-                EndNode.Font = font2
+                EndNode.Font = font_J
         End Select
         EndNode.Text = SelectStr(IsLang(), 213)
         EndNode.EnabledHandles = AdjustmentHandles.Move

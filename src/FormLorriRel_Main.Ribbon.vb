@@ -417,10 +417,10 @@ Partial Public Class FormLorriRel_Main
 
     Private Sub Diagram_EndLoad(ByVal sender As Object, ByVal e As System.EventArgs) Handles Diagram.EndLoad
         ' Every load resets the diagram bounds to 5000 by 3000 at the origin.
-        Dim I As New RectangleF()
-        I.Width = 5000
-        I.Height = 3000
-        Diagram.Bounds = I
+        Dim NewBounds As New RectangleF()
+        NewBounds.Width = 5000
+        NewBounds.Height = 3000
+        Diagram.Bounds = NewBounds
         SB_Buffer.Caption = SelectStr(IsLang, 1)
     End Sub
 

@@ -39,7 +39,7 @@ Public Class FormLorriRel_SetPort
 
         ' The setting is in milliseconds and the slider in seconds; Int truncates, so 2500 shows
         ' as 2.
-        TrackBarTimeOut.Value = CInt(Int(PCCOmmPortTimeOut / 1000))
+        TrackBarTimeOut.Value = CInt(Int(PCCommPortTimeOut / 1000))
     End Sub
 
 
@@ -65,7 +65,7 @@ Public Class FormLorriRel_SetPort
         End If
 
         ' Seconds back to milliseconds, e.g. 5 becomes 5000.
-        PCCOmmPortTimeOut = TrackBarTimeOut.Value * 1000
+        PCCommPortTimeOut = TrackBarTimeOut.Value * 1000
 
         FormLorriRel_Main.SB_PORT.Caption = PCCommPortName
 

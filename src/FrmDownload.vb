@@ -96,7 +96,7 @@ Public Class FrmDownload
             '-- Wait for response --
             CommTimeoutOK = False
             CommReceiveOK = False
-            TimeOutTimer.Interval = PCCOmmPortTimeOut
+            TimeOutTimer.Interval = PCCommPortTimeOut
             TimeOutTimer.Enabled = True
 
             Do

@@ -28,7 +28,7 @@ Module ModuleLorriRel
   Public Const WAVEINDEX_RECYCLE As Int32 = 6
   '=============================================================
   Public PCCommPortName As String = "COM1"
-  Public PCCOmmPortTimeOut As Int32 = 3000
+  Public PCCommPortTimeOut As Int32 = 3000
   Public cDir As String = "C:\"
   Public cFile As String = "noname.tcard"
   ''' <summary>
@@ -360,7 +360,7 @@ Module ModuleLorriRel
     If PCCommPortName = "COM:None" Then
       PCCommPortName = ChoiceBestCommPort()
     End If
-    PCCOmmPortTimeOut = CInt(Val(INI.GetString(TempStr, "PortTimeOut", "3000")))
+    PCCommPortTimeOut = CInt(Val(INI.GetString(TempStr, "PortTimeOut", "3000")))
     FormLorriRel_Main.SB_PORT.Caption = PCCommPortName
   End Sub
 
@@ -388,7 +388,7 @@ Module ModuleLorriRel
 
     TempStr = "Setting"
     INI.WriteString(TempStr, "ControllerPort", PCCommPortName)
-    INI.WriteString(TempStr, "PortTimeOut", Trim(Str(PCCOmmPortTimeOut)))
+    INI.WriteString(TempStr, "PortTimeOut", Trim(Str(PCCommPortTimeOut)))
   End Sub
 
   Public Function IsLang() As String

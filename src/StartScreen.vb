@@ -113,8 +113,8 @@ NetErr:
         Dim Section As String
         Dim Value As String
         Dim Fcopy As Integer
-        Dim ByeByeDir As String
-        Dim UpdateDir As String
+        Dim SectionDir As String
+        Dim LocalUpdateVal As String
         Dim UpdateVal As String
         Dim UpdateTxt As String
         Dim strUrl As String
@@ -219,23 +219,23 @@ NetErr:
 
             If Not Value = "" Then
                 Value = Trim(ini.GetString(Section, "Directory", ""))
-                ByeByeDir = Application.StartupPath & "\" & Value
+                SectionDir = Application.StartupPath & "\" & Value
 
-                If Not Value = "" AndAlso IsInsideFolder(Application.StartupPath, ByeByeDir) Then
+                If Not Value = "" AndAlso IsInsideFolder(Application.StartupPath, SectionDir) Then
 
                     strUrl = Trim(ini.GetString(Section, "Url", ""))
 
                     Dim UpdateCheck As Boolean = False
-                    UpdateTxt = ByeByeDir & "\update.txt"
+                    UpdateTxt = SectionDir & "\update.txt"
 
                     If Dir(UpdateTxt) <> "" Then
 
                         Dim SourceFile As New StreamReader(UpdateTxt)
-                        UpdateDir = Trim(SourceFile.ReadLine())
+                        LocalUpdateVal = Trim(SourceFile.ReadLine())
                         SourceFile.Close()
                         SourceFile.Dispose()
 
-                        If UpdateVal > UpdateDir Then
+                        If UpdateVal > LocalUpdateVal Then
                             UpdateCheck = True
                         Else
                             lblMsg.Text = IIf(LanguageIsKorean(), "업데이트 확인...", "Checking for updates...")
@@ -258,8 +258,8 @@ NetErr:
 
                             Dim Buffer() As Byte = New Byte((1024) - 1) {}
                             Dim urlFile As String = strUrl & Value
-                            Dim saveFile As String = ByeByeDir & "\" & Value
-                            If Not IsInsideFolder(ByeByeDir, saveFile) Then
+                            Dim saveFile As String = SectionDir & "\" & Value
+                            If Not IsInsideFolder(SectionDir, saveFile) Then
                                 Continue For
                             End If
                             Dim WebRequ As WebRequest = WebRequest.Create(urlFile)

@@ -292,8 +292,8 @@ Public Class XtraFuncRemote
     ''' SelectedIndex again, so each case must end in a state that maps back to the same value.
     ''' </summary>
     Private Sub cbValue_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cbValue.SelectedIndexChanged
-        Dim strKey As Double = Val(cbValue.SelectedItem)
-        Select Case strKey
+        Dim Key As Double = Val(cbValue.SelectedItem)
+        Select Case Key
             Case 0
                 rbRelease.Checked = True
                 CheckBoxA.Checked = False

@@ -100,7 +100,7 @@ Public Class RobotTests
 
         Line.Controller.Kill()
         Line.Controller.WaitForExit()
-        PCCOmmPortTimeOut = 1000
+        PCCommPortTimeOut = 1000
         Dim started As Date = Now
         Assert.Equal("Error !", Download()(1))
         Assert.True((Now - started).TotalSeconds >= 1)
@@ -189,7 +189,7 @@ Public Class RobotTests
                 End Sub)
             TestApp.Run(Sub() TestApp.CallMember(TestApp.Main, "iPort_ItemClick", Nothing, Nothing))
             Assert.Equal({"COM12", "COM3"}, listed)
-            Assert.Equal({"COM3", "5000"}, {PCCommPortName, CStr(PCCOmmPortTimeOut)})
+            Assert.Equal({"COM3", "5000"}, {PCCommPortName, CStr(PCCommPortTimeOut)})
             Assert.Equal("COM3", TestApp.Main.SB_PORT.Caption)
             Assert.Equal("COM3", ChoiceBestCommPort())
         Finally

@@ -16,14 +16,14 @@ Public Class Win32Tests
         Dim form = TestApp.Run(Function() LORRIREL.My.MyProject.Forms.FormLorriRel_Main)
         Dim bounds = TestApp.Run(Function() form.Bounds)
         Dim panel = TestApp.Run(Function() form.panelContainer2.Width)
-        Dim port = PCCommPortName, timeOut = PCCOmmPortTimeOut
+        Dim port = PCCommPortName, timeOut = PCCommPortTimeOut
         Try
             TestApp.Run(Sub()
                             form.WindowState = FormWindowState.Normal
                             form.SetBounds(40, 30, 900, 640)
                             form.panelContainer2.Width = 150
                             PCCommPortName = "COM5"
-                            PCCOmmPortTimeOut = 7000
+                            PCCommPortTimeOut = 7000
                         End Sub)
             Assert.True(TestApp.Eventually(Function() TestApp.Run(Function() form.Bounds.Width = 900)))
             Dim saved = TestApp.Run(Function() form.Bounds)
@@ -38,7 +38,7 @@ Public Class Win32Tests
                             form.SetBounds(5, 6, 950, 700)
                             form.panelContainer2.Width = 120
                             PCCommPortName = "COM1"
-                            PCCOmmPortTimeOut = 3000
+                            PCCommPortTimeOut = 3000
                         End Sub)
             Assert.True(TestApp.Eventually(Function() TestApp.Run(Function() form.Bounds.Width = 950)))
             TestApp.Run(Sub() LoadINI())
@@ -47,7 +47,7 @@ Public Class Win32Tests
             Assert.Equal(150, TestApp.Run(Function() form.panelContainer2.Width))
             Assert.Equal("COM5", PCCommPortName)
             Assert.Equal("COM5", TestApp.Run(Function() form.SB_PORT.Caption))
-            Assert.Equal(7000, PCCOmmPortTimeOut)
+            Assert.Equal(7000, PCCommPortTimeOut)
         Finally
             TestApp.Run(Sub()
                             form.Bounds = bounds
@@ -55,7 +55,7 @@ Public Class Win32Tests
                             form.SB_PORT.Caption = port
                         End Sub)
             PCCommPortName = port
-            PCCOmmPortTimeOut = timeOut
+            PCCommPortTimeOut = timeOut
             If kept Is Nothing Then File.Delete(path) Else File.WriteAllText(path, kept)
         End Try
     End Sub
